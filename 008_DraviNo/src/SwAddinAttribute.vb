@@ -1,0 +1,16 @@
+''' <summary>
+''' RegisterFunction reads these fields to fill the add-in registry keys.
+''' </summary>
+<AttributeUsage(AttributeTargets.Class)> _
+Class SwAddinAttribute
+    Inherits Attribute
+
+    Public Description As String = ""
+    Public Title As String = ""
+    Public LoadAtStartup As Boolean = False
+
+    Public Sub Reserved()
+    End Sub
+
+
+End Class

@@ -1,0 +1,5 @@
+Imports SolidWorks.Interop.edrawings
+Imports SolidWorks.Interop.EModelViewControl
+Partial Module ConvEDW
+
+End Module

@@ -1,0 +1,3 @@
+Module ConvEXE
+
+End Module

@@ -1,0 +1,3 @@
+Module ConvMACRO
+
+End Module

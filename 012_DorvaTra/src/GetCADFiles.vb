@@ -1,0 +1,3 @@
+Module GetCADFiles
+
+End Module

@@ -1,0 +1,3 @@
+Module GetConvInfo
+
+End Module

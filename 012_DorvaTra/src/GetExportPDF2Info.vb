@@ -1,0 +1,3 @@
+Module GetExportPDF2Info
+
+End Module

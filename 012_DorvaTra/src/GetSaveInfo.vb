@@ -1,0 +1,3 @@
+Module GetSaveInfo
+
+End Module

@@ -1,0 +1,3 @@
+Module GetTiffInfo
+
+End Module

@@ -1,0 +1,2 @@
+Module TempFolDel
+End Module

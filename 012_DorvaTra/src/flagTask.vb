@@ -1,0 +1,3 @@
+Module flagTask
+
+End Module
