@@ -173,6 +173,10 @@ Partial Public Class SwAddin
         Exit Sub
     End Sub
 
+    Public Sub AttachSWEvents()
+
+    End Sub
+
     ' ドキュメントイベントハンドラの接続
     Sub AttachEventHandlers()
         AttachSWEvents()

@@ -1,0 +1,120 @@
+' Stand-in for the CAD host's sldworks interop (SOLIDWORKS): the interfaces as the parts declare their variables,
+' with only the members that the parts call. They are implemented by the plain classes of this folder.
+Namespace SolidWorks.Interop.sldworks
+
+    Public Interface SldWorks
+        Function RevisionNumber() As String
+        Function SetAddinCallbackInfo(ByVal ModuleHandle As Integer, ByVal AddinCallbacks As Object, ByVal Cookie As Integer) As Boolean
+        Function AddMenuItem3(ByVal DocType As Integer, ByVal Cookie As Integer, ByVal MenuItem As String, ByVal Position As Integer, ByVal CallbackFunction As String, ByVal EnableMethod As String, ByVal HintString As String, ByVal BitmapFilePath As String) As Integer
+        Function RemoveMenu(ByVal DocType As Integer, ByVal MenuItemString As String, ByVal CallbackFcnAndModule As String) As Boolean
+        ReadOnly Property ActiveDoc() As Object
+        Function OpenDoc6(ByVal FileName As String, ByVal Type As Integer, ByVal Options As Integer, ByVal Configuration As String, ByRef Errors As Integer, ByRef Warnings As Integer) As ModelDoc2
+        Sub CloseDoc(ByVal Name As String)
+        Function CloseAllDocuments(ByVal IncludeUnsaved As Boolean) As Boolean
+        Function NewDocument(ByVal TemplateName As String, ByVal PaperSize As Integer, ByVal Width As Double, ByVal Height As Double) As Object
+        Function GetFirstDocument() As Object
+        Function GetDocuments() As Object
+        Function ActivateDoc2(ByVal Name As String, ByVal Silent As Boolean, ByRef Errors As Integer) As Object
+        Function GetUserPreferenceToggle(ByVal UserPreferenceValue As Integer) As Boolean
+        Sub SetUserPreferenceToggle(ByVal UserPreferenceValue As Integer, ByVal OnFlag As Boolean)
+        Function GetUserPreferenceIntegerValue(ByVal UserPreferenceValue As Integer) As Integer
+        Function SetUserPreferenceIntegerValue(ByVal UserPreferenceValue As Integer, ByVal Value As Integer) As Boolean
+        Function GetUserPreferenceDoubleValue(ByVal UserPreferenceValue As Integer) As Double
+        Function SetUserPreferenceDoubleValue(ByVal UserPreferenceValue As Integer, ByVal Value As Double) As Boolean
+        Function GetUserPreferenceStringValue(ByVal UserPreferenceValue As Integer) As String
+        Function SetUserPreferenceStringValue(ByVal UserPreferenceValue As Integer, ByVal Value As String) As Boolean
+        Function SendMsgToUser2(ByVal Message As String, ByVal Icon As Integer, ByVal Buttons As Integer) As Integer
+        Function GetActiveConfigurationName(ByVal FilePathName As String) As String
+        Function LoadAddIn(ByVal FileName As String) As Integer
+        Function UnloadAddIn(ByVal FileName As String) As Integer
+        Property Visible() As Boolean
+    End Interface
+
+    Public Interface ICommandManager
+    End Interface
+
+    Public Interface ModelDoc2
+        Function GetTitle() As String
+        Function GetPathName() As String
+        Function [GetType]() As Integer
+        Property Visible() As Boolean
+        Function GetNext() As Object
+        ReadOnly Property Extension() As ModelDocExtension
+        ReadOnly Property FeatureManager() As FeatureManager
+        ReadOnly Property ConfigurationManager() As ConfigurationManager
+        Property CustomInfo2(ByVal Configuration As String, ByVal FieldName As String) As String
+        Function AddCustomInfo3(ByVal Configuration As String, ByVal FieldName As String, ByVal FieldType As Integer, ByVal FieldValue As String) As Boolean
+        Function DeleteCustomInfo2(ByVal Configuration As String, ByVal FieldName As String) As Boolean
+        Function GetCustomInfoNames() As Object
+        Function GetCustomInfoNames2(ByVal Configuration As String) As Object
+        Function GetCustomInfoCount() As Integer
+        Function GetCustomInfoCount2(ByVal Configuration As String) As Integer
+        Function GetCustomInfoValue(ByVal Configuration As String, ByVal FieldName As String) As String
+        Function GetCustomInfoType3(ByVal Configuration As String, ByVal FieldName As String) As Integer
+        Property SummaryInfo(ByVal FieldId As Integer) As String
+        Function GetConfigurationNames() As Object
+        Function GetConfigurationCount() As Integer
+        Function GetActiveConfiguration() As Object
+        Function GetConfigurationByName(ByVal Name As String) As Object
+        Function ShowConfiguration2(ByVal ConfigurationName As String) As Boolean
+        Function ShowConfiguration(ByVal ConfigurationName As String) As Boolean
+        Sub Save()
+        Function Save2(ByVal Silent As Boolean) As Integer
+        Function Save3(ByVal Options As Integer, ByRef Errors As Integer, ByRef Warnings As Integer) As Boolean
+        Function SaveAs(ByVal NewName As String) As Boolean
+        Function SaveAs4(ByVal Name As String, ByVal Version As Integer, ByVal Options As Integer, ByRef Errors As Integer, ByRef Warnings As Integer) As Boolean
+        Function GetSaveFlag() As Boolean
+        Sub SetSaveFlag()
+        Function EditRebuild3() As Boolean
+        Function ForceRebuild3(ByVal TopOnly As Boolean) As Boolean
+        Sub ClearSelection2(ByVal All As Boolean)
+        Function InsertSketch2(ByVal UpdateEditRebuild As Boolean) As Boolean
+        Function SketchRectangle(ByVal Val1 As Double, ByVal Val2 As Double, ByVal Z1 As Double, ByVal Val3 As Double, ByVal Val4 As Double, ByVal Z2 As Double, ByVal Val5 As Boolean) As Boolean
+    End Interface
+
+    Public Interface PartDoc
+    End Interface
+
+    Public Interface AssemblyDoc
+    End Interface
+
+    Public Interface DrawingDoc
+    End Interface
+
+    Public Interface ModelDocExtension
+        Function CustomPropertyManager(ByVal ConfigName As String) As CustomPropertyManager
+    End Interface
+
+    Public Interface CustomPropertyManager
+        ReadOnly Property Count() As Integer
+        Function GetNames() As Object
+        Function [Get](ByVal FieldName As String) As String
+        Function Get2(ByVal FieldName As String, ByRef ValOut As String, ByRef ResolvedValOut As String) As Boolean
+        Function Get4(ByVal FieldName As String, ByVal UseCached As Boolean, ByRef ValOut As String, ByRef ResolvedValOut As String) As Boolean
+        Function Get5(ByVal FieldName As String, ByVal UseCached As Boolean, ByRef ValOut As String, ByRef ResolvedValOut As String, ByRef WasResolved As Boolean) As Integer
+        Function Get6(ByVal FieldName As String, ByVal UseCached As Boolean, ByRef ValOut As String, ByRef ResolvedValOut As String, ByRef WasResolved As Boolean, ByRef LinkToProperty As Boolean) As Integer
+        Function Add2(ByVal FieldName As String, ByVal FieldType As Integer, ByVal FieldValue As String) As Integer
+        Function Add3(ByVal FieldName As String, ByVal FieldType As Integer, ByVal FieldValue As String, ByVal OverwriteExisting As Integer) As Integer
+        Function [Set](ByVal FieldName As String, ByVal FieldValue As String) As Integer
+        Function Set2(ByVal FieldName As String, ByVal FieldValue As String) As Integer
+        Function Delete(ByVal FieldName As String) As Integer
+        Function Delete2(ByVal FieldName As String) As Integer
+        Function GetType2(ByVal FieldName As String) As Integer
+    End Interface
+
+    Public Interface Configuration
+        Property Name() As String
+        ReadOnly Property CustomPropertyManager() As CustomPropertyManager
+        Function GetParent() As Configuration
+        Function GetChildren() As Object
+    End Interface
+
+    Public Interface ConfigurationManager
+        ReadOnly Property ActiveConfiguration() As Configuration
+    End Interface
+
+    Public Interface FeatureManager
+        Function FeatureExtrusion(ByVal Sd As Boolean, ByVal Flip As Boolean, ByVal Dir As Boolean, ByVal T1 As Integer, ByVal T2 As Integer, ByVal D1 As Double, ByVal D2 As Double, ByVal Dchk1 As Boolean, ByVal Dchk2 As Boolean, ByVal Ddir1 As Boolean, ByVal Ddir2 As Boolean, ByVal Dang1 As Double, ByVal Dang2 As Double, ByVal OffsetReverse1 As Boolean, ByVal OffsetReverse2 As Boolean, ByVal TranslateSurface1 As Boolean, ByVal TranslateSurface2 As Boolean, ByVal Merge As Boolean, ByVal UseFeatScope As Boolean, ByVal UseAutoSelect As Boolean) As Object
+    End Interface
+
+End Namespace

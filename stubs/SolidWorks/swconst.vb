@@ -1,0 +1,185 @@
+' Stand-in for the CAD host's swconst interop (SOLIDWORKS): the enum members that the parts name.
+' The values are the stand-in's own, except where a part compares with a plain number.
+Namespace SolidWorks.Interop.swconst
+
+    Public Enum swComponentSuppressionState_e
+        swComponentFullyLightweight = 4
+        swComponentFullyResolved = 2
+        swComponentLightweight = 1
+        swComponentResolved = 3
+        swComponentSuppressed = 0
+    End Enum
+
+    Public Enum swComponentVisibilityState_e
+        swComponentHidden = 0
+    End Enum
+
+    Public Enum swCustomInfoType_e
+        swCustomInfoDate = 64
+        swCustomInfoNumber = 3
+        swCustomInfoText = 30
+        swCustomInfoYesOrNo = 11
+    End Enum
+
+    Public Enum swDimensionDrivenState_e
+        swDimensionDriven = 0
+        swDimensionNotDriven = 1
+    End Enum
+
+    Public Enum swDimensionTextParts_e
+        swDimensionTextSuffix = 2
+    End Enum
+
+    Public Enum swDimensionType_e
+        swAngular = 0
+    End Enum
+
+    Public Enum swDisplayMode_e
+        swHIDDEN_GREYED = 0
+    End Enum
+
+    Public Enum swDocType_e
+        swDocASSEMBLY = 2
+        swDocPART = 1
+    End Enum
+
+    Public Enum swDocumentTypes_e
+        swDocASSEMBLY = 2
+        swDocDRAWING = 3
+        swDocNONE = 0
+        swDocPART = 1
+    End Enum
+
+    Public Enum swDrawingViewTypes_e
+        swDrawingDetailView = 0
+        swDrawingNamedView = 1
+        swDrawingProjectedView = 2
+        swDrawingSectionView = 3
+        swDrawingStandardView = 4
+    End Enum
+
+    Public Enum swDwgPaperSizes_e
+        swDwgPaperA0size = 0
+        swDwgPaperA1size = 1
+        swDwgPaperA2size = 2
+        swDwgPaperA3size = 3
+        swDwgPaperA4size = 4
+        swDwgPaperA4sizeVertical = 5
+    End Enum
+
+    Public Enum swDwgTemplates_e
+        swDwgTemplateA2size = 0
+    End Enum
+
+    Public Enum swEndConditions_e
+        swEndCondBlind = 0
+    End Enum
+
+    Public Enum swExportDataFileType_e
+        swExportPdfData = 0
+    End Enum
+
+    Public Enum swExportDataSheetsToExport_e
+        swExportData_ExportSpecifiedSheets = 0
+    End Enum
+
+    Public Enum swFileLoadWarning_e
+        swFileLoadWarning_AlreadyOpen = 0
+    End Enum
+
+    Public Enum swLengthUnit_e
+        swMETER = 0
+    End Enum
+
+    Public Enum swMessageBoxBtn_e
+        swMbOk = 2
+    End Enum
+
+    Public Enum swMessageBoxIcon_e
+        swMbStop = 3
+    End Enum
+
+    Public Enum swOpenDocOptions_e
+        swOpenDocOptions_LoadModel = 16
+        swOpenDocOptions_Silent = 1
+    End Enum
+
+    Public Enum swSaveAsOptions_e
+        swSaveAsOptions_Copy = 2
+        swSaveAsOptions_Silent = 1
+    End Enum
+
+    Public Enum swSaveAsVersion_e
+        swSaveAsCurrentVersion = 0
+        swSaveAsStandardDrawing = 1
+    End Enum
+
+    Public Enum swSelectType_e
+        swSelDIMENSIONS = 0
+    End Enum
+
+    Public Enum swSetValueInConfiguration_e
+        swThisConfiguration = 0
+    End Enum
+
+    Public Enum swSummInfoField_e
+        swSumInfoAuthor = 0
+        swSumInfoComment = 1
+        swSumInfoKeywords = 2
+        swSumInfoSubject = 3
+        swSumInfoTitle = 4
+    End Enum
+
+    Public Enum swTextJustification_e
+        swTextJustificationCenter = 0
+    End Enum
+
+    Public Enum swTolType_e
+        swTolBASIC = 0
+        swTolBILAT = 1
+        swTolBLOCK = 2
+        swTolFIT = 3
+        swTolFITTOLONLY = 4
+        swTolFITWITHTOL = 5
+        swTolGENERAL = 6
+        swTolLIMIT = 7
+        swTolMAX = 8
+        swTolMETRIC = 9
+        swTolMIN = 10
+        swTolNONE = 11
+        swTolSYMMETRIC = 12
+    End Enum
+
+    Public Enum swUserPreferenceIntegerValue_e
+        swTiffCompressionScheme = 0
+        swTiffImageType = 1
+        swTiffPrintDPI = 2
+        swTiffPrintPaperSize = 3
+        swTiffScreenOrPrintCapture = 4
+    End Enum
+
+    Public Enum swUserPreferenceOption_e
+        swDetailingNoOptionSpecified = 0
+    End Enum
+
+    Public Enum swUserPreferenceStateType_e
+        swAllConfiguration = 0
+    End Enum
+
+    Public Enum swUserPreferenceStringValue_e
+        swDefaultTemplatePart = 0
+    End Enum
+
+    Public Enum swUserPreferenceToggle_e
+        swDisplayAnnotations = 0
+        swDisplayFeatureDimensions = 1
+        swLoadStructuredFromSLDASM = 2
+        swPDFExportEmbedFonts = 3
+        swPDFExportHighQuality = 4
+        swPDFExportInColor = 5
+        swPDFExportPrintHeaderFooter = 6
+        swPDFExportUseCurrentPrintLineWeights = 7
+        swSuppressionState = 8
+    End Enum
+
+End Namespace
