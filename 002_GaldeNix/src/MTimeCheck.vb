@@ -1,6 +1,6 @@
 Imports System.Runtime.InteropServices
 Imports Microsoft.Win32
-Module MTimeCheck
+Public Module MTimeCheck
 
     ' Program IDに依存するコードです。
     ' Const PROGRAM_ID As String の
