@@ -6,7 +6,7 @@ Module ASText
     Public swApplication As SolidWorks.Interop.sldworks.SldWorks
 
     '■ ShellExecute API宣言
-    Private Declare Function ShellExecute Lib "Shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal ipverb As String, ByVal lpfile As String, ByVal lpparameters As String, ByVal lpDirectory As String, ByVal nshowcmd As Integer) As Integer
+    Private Declare Function ShellExecute Lib "Shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As Integer, <MarshalAs(UnmanagedType.LPStr)> ByVal ipverb As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpfile As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpparameters As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpDirectory As String, ByVal nshowcmd As Integer) As Integer
     Public Sub ASTHen()
         Dim RegCheckExcel As String
         Dim CkOSVersion As Short

@@ -144,6 +144,15 @@ static int section_end(ini_t *ini, int start) {
     while (i < ini->n && !is_section(ini->lines[i], name, sizeof name)) i++;
     return i;
 }
+/* characters (UTF-16 units) in the first n bytes of UTF-8 text: what a caller's Left(buffer, result) counts */
+static int chars(const char *u, int n) {
+    int c = 0;
+    for (int i = 0; i < n; i++) {
+        unsigned char b = (unsigned char)u[i];
+        if ((b & 0xC0) != 0x80) c += b >= 0xF0 ? 2 : 1;
+    }
+    return c;
+}
 /* copy a list of strings (each NUL-terminated, list ends with an extra NUL) into buf of size n */
 static int put_list(char *buf, int n, char **items, int count) {
     int pos = 0;
@@ -151,12 +160,12 @@ static int put_list(char *buf, int n, char **items, int count) {
     for (int i = 0; i < count; i++) {
         char *u = from_file(items[i]);
         int l = strlen(u);
-        if (pos + l + 2 > n) { l = n - pos - 2; if (l < 0) l = 0; memcpy(buf + pos, u, l); pos += l; buf[pos] = 0; buf[pos + 1] = 0; free(u); return n - 2; }
+        if (pos + l + 2 > n) { l = n - pos - 2; if (l < 0) l = 0; memcpy(buf + pos, u, l); pos += l; buf[pos] = 0; buf[pos + 1] = 0; free(u); return chars(buf, n - 2); }
         memcpy(buf + pos, u, l); pos += l; buf[pos++] = 0;
         free(u);
     }
     buf[pos] = 0;
-    return pos;
+    return chars(buf, pos);
 }
 static int put_string(char *buf, int n, const char *file_bytes, int convert) {
     char *u = convert ? from_file(file_bytes) : strdup(file_bytes);
@@ -165,7 +174,7 @@ static int put_string(char *buf, int n, const char *file_bytes, int convert) {
     if (l > n - 1) l = n - 1;
     memcpy(buf, u, l); buf[l] = 0;
     free(u);
-    return l;
+    return chars(buf, l);
 }
 
 int GetPrivateProfileStringA(const char *app, const char *key, const char *def, char *buf, int n, const char *file) {
