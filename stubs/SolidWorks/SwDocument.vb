@@ -259,6 +259,7 @@ Namespace SolidWorks.Interop.sldworks
         End Function
 
         Public Sub ClearSelection2(ByVal All As Boolean) Implements ModelDoc2.ClearSelection2
+            Selection.Clear()
         End Sub
 
         '---- sketches and features: [Sketch <n>] sections with one line per entity

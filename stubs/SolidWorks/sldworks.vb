@@ -28,6 +28,8 @@ Namespace SolidWorks.Interop.sldworks
         Function LoadAddIn(ByVal FileName As String) As Integer
         Function UnloadAddIn(ByVal FileName As String) As Integer
         Property Visible() As Boolean
+        Function GetProcessID() As Integer
+        Property UserControl() As Boolean
     End Interface
 
     Public Interface ICommandManager
@@ -70,6 +72,13 @@ Namespace SolidWorks.Interop.sldworks
         Sub ClearSelection2(ByVal All As Boolean)
         Function InsertSketch2(ByVal UpdateEditRebuild As Boolean) As Boolean
         Function SketchRectangle(ByVal Val1 As Double, ByVal Val2 As Double, ByVal Z1 As Double, ByVal Val3 As Double, ByVal Val4 As Double, ByVal Z2 As Double, ByVal Val5 As Boolean) As Boolean
+        ReadOnly Property SketchManager() As SketchManager
+        Function GetActiveSketch2() As Object
+        Sub EditSketch()
+        Sub ClearSelection()
+        Sub ViewZoomtofit2()
+        Sub SketchAddConstraints(ByVal IdStr As String)
+        Sub SketchConstraintsDelAll()
     End Interface
 
     Public Interface PartDoc
@@ -83,6 +92,44 @@ Namespace SolidWorks.Interop.sldworks
 
     Public Interface ModelDocExtension
         Function CustomPropertyManager(ByVal ConfigName As String) As CustomPropertyManager
+        Function SelectByID2(ByVal Name As String, ByVal Type As String, ByVal X As Double, ByVal Y As Double, ByVal Z As Double, ByVal Append As Boolean, ByVal Mark As Integer, ByVal Callout As Object, ByVal SelectOption As Integer) As Boolean
+    End Interface
+
+    Public Interface SketchManager
+        Sub InsertSketch(ByVal UpdateEditRebuild As Boolean)
+        Sub Insert3DSketch(ByVal UpdateEditRebuild As Boolean)
+        ReadOnly Property ActiveSketch() As Sketch
+        Function CreatePoint(ByVal X As Double, ByVal Y As Double, ByVal Z As Double) As SketchPoint
+        Function CreateLine(ByVal X1 As Double, ByVal Y1 As Double, ByVal Z1 As Double, ByVal X2 As Double, ByVal Y2 As Double, ByVal Z2 As Double) As SketchSegment
+        Function CreateSpline(ByVal PointData As Object) As SketchSegment
+    End Interface
+
+    Public Interface Sketch
+        Function GetSketchPoints2() As Object
+    End Interface
+
+    Public Interface SketchPoint
+        Property X() As Double
+        Property Y() As Double
+        Property Z() As Double
+    End Interface
+
+    Public Interface SketchSegment
+    End Interface
+
+    Public Interface SketchLine
+    End Interface
+
+    Public Interface SketchSpline
+    End Interface
+
+    Public Interface SketchRelationManager
+    End Interface
+
+    Public Interface SketchRelation
+    End Interface
+
+    Public Interface ModelWindow
     End Interface
 
     Public Interface CustomPropertyManager
