@@ -88,12 +88,12 @@ Friend Class FReplace
                     A_PartNAME = MdlCADTOOL.F_CBlist.ListView1.Items(no).SubItems(6).Text & "@" & NAME_M
 					retval = SwSubmodel.Extension.SelectByID2(A_PartNAME, "COMPONENT", 0, 0, 0, False, 0, Nothing, 0)
 					If retval = True Then
-						retval = SwSubmodel.ReplaceComponents(Text_Replace.Text, refconfig, False, True)
+						retval = CType(SwSubmodel, AssemblyDoc).ReplaceComponents(Text_Replace.Text, refconfig, False, True)
 					End If
 				Else
 					retval = Swmodel.Extension.SelectByID2(A_PartNAME, "COMPONENT", 0, 0, 0, False, 0, Nothing, 0)
 					If retval = True Then
-						retval = Swmodel.ReplaceComponents(Text_Replace.Text, refconfig, False, True)
+						retval = CType(Swmodel, AssemblyDoc).ReplaceComponents(Text_Replace.Text, refconfig, False, True)
 					End If
 				End If
 			End If

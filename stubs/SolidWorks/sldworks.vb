@@ -30,6 +30,7 @@ Namespace SolidWorks.Interop.sldworks
         Property Visible() As Boolean
         Function GetProcessID() As Integer
         Property UserControl() As Boolean
+        Function ReplaceReferencedDocument(ByVal ReferencingDocument As String, ByVal ReferencedDocument As String, ByVal NewReference As String) As Boolean
     End Interface
 
     Public Interface ICommandManager
@@ -79,12 +80,17 @@ Namespace SolidWorks.Interop.sldworks
         Sub ViewZoomtofit2()
         Sub SketchAddConstraints(ByVal IdStr As String)
         Sub SketchConstraintsDelAll()
+        ReadOnly Property SelectionManager() As SelectionMgr
+        Function FirstFeature() As Object
+        Sub EditDelete()
     End Interface
 
     Public Interface PartDoc
     End Interface
 
     Public Interface AssemblyDoc
+        Function GetComponents(ByVal ToplevelOnly As Boolean) As Object
+        Function ReplaceComponents(ByVal FileName As String, ByVal ConfigName As String, ByVal ReplaceAllInstance As Boolean, ByVal ReAttachMates As Boolean) As Boolean
     End Interface
 
     Public Interface DrawingDoc
@@ -153,7 +159,33 @@ Namespace SolidWorks.Interop.sldworks
         Property Name() As String
         ReadOnly Property CustomPropertyManager() As CustomPropertyManager
         Function GetParent() As Configuration
+        Function GetRootComponent() As Component2
         Function GetChildren() As Object
+    End Interface
+
+    Public Interface SelectionMgr
+        Function GetSelectedObject6(ByVal Index As Integer, ByVal Mark As Integer) As Object
+    End Interface
+
+    Public Interface Component2
+        ReadOnly Property Name() As String
+        Function GetChildren() As Object
+        Function GetPathName() As String
+        Function GetParent() As Component2
+        Function GetSuppression() As Integer
+        Function SetSuppression2(ByVal State As Integer) As Integer
+        Property Visible() As Integer
+        Function IsHidden(ByVal ConsiderSuppressed As Boolean) As Boolean
+        Property ReferencedConfiguration() As String
+        Function GetModelDoc2() As Object
+        Function GetModelDoc() As Object
+        Function Select2(ByVal Append As Boolean, ByVal Mark As Integer) As Boolean
+    End Interface
+
+    Public Interface Feature
+        ReadOnly Property Name() As String
+        Function GetTypeName2() As String
+        Function GetNextFeature() As Object
     End Interface
 
     Public Interface ConfigurationManager
