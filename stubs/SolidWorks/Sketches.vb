@@ -40,6 +40,7 @@ Namespace SolidWorks.Interop.sldworks
             Select Case UCase(Type)
                 Case "PLANE" : found = PlaneNames().Contains(Name)
                 Case "SKETCH" : found = Data.Find("Sketch", Name) IsNot Nothing
+                Case "COMPONENT" : found = FindComponent(Name) IsNot Nothing
             End Select
             If found Then Selection.Add(New KeyValuePair(Of String, String)(UCase(Type), Name))
             Return found
