@@ -236,6 +236,7 @@ Namespace SolidWorks.Interop.sldworks
             s.SetValue("Kind", Path.GetExtension(local).TrimStart("."c).ToUpperInvariant())
             s.SetValue("Source", GetPathName())
             s.SetValue("Configuration", ActiveConfigurationName())
+            RecordExportSheets(s)
             For Each sec In Data.Sections
                 rec.Sections.Add(sec)
             Next

@@ -31,6 +31,10 @@ Namespace SolidWorks.Interop.sldworks
         Function GetProcessID() As Integer
         Property UserControl() As Boolean
         Function ReplaceReferencedDocument(ByVal ReferencingDocument As String, ByVal ReferencedDocument As String, ByVal NewReference As String) As Boolean
+        Function VersionHistory(ByVal FileName As String) As Object
+        Function GetExportFileData(ByVal FileType As Integer) As Object
+        Function GetUserPreferenceStringListValue(ByVal UserPreference As Integer) As String
+        Sub SetUserPreferenceStringListValue(ByVal UserPreference As Integer, ByVal Value As String)
     End Interface
 
     Public Interface ICommandManager
@@ -83,6 +87,7 @@ Namespace SolidWorks.Interop.sldworks
         ReadOnly Property SelectionManager() As SelectionMgr
         Function FirstFeature() As Object
         Sub EditDelete()
+        Function GetLayerManager() As Object
     End Interface
 
     Public Interface PartDoc
@@ -94,11 +99,35 @@ Namespace SolidWorks.Interop.sldworks
     End Interface
 
     Public Interface DrawingDoc
+        Function GetSheetCount() As Integer
+        Function GetSheetNames() As Object
+        Function ActivateSheet(ByVal Name As String) As Boolean
+        Function GetCurrentSheet() As Object
+    End Interface
+
+    Public Interface Sheet
+        Function GetName() As String
+        Function GetProperties() As Object
+    End Interface
+
+    Public Interface LayerMgr
+        Function GetLayerList() As Object
+        Function GetLayer(ByVal Name As String) As Object
+        Function DeleteLayer(ByVal Name As String) As Boolean
+    End Interface
+
+    Public Interface Layer
+        Property Visible() As Boolean
+    End Interface
+
+    Public Interface ExportPdfData
+        Function SetSheets(ByVal Which As Integer, ByVal SheetNames As Object) As Boolean
     End Interface
 
     Public Interface ModelDocExtension
         Function CustomPropertyManager(ByVal ConfigName As String) As CustomPropertyManager
         Function SelectByID2(ByVal Name As String, ByVal Type As String, ByVal X As Double, ByVal Y As Double, ByVal Z As Double, ByVal Append As Boolean, ByVal Mark As Integer, ByVal Callout As Object, ByVal SelectOption As Integer) As Boolean
+        Function SaveAs(ByVal Name As String, ByVal Version As Integer, ByVal Options As Integer, ByVal ExportData As Object, ByRef Errors As Integer, ByRef Warnings As Integer) As Boolean
     End Interface
 
     Public Interface SketchManager

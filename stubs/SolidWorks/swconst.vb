@@ -76,11 +76,11 @@ Namespace SolidWorks.Interop.swconst
     End Enum
 
     Public Enum swExportDataFileType_e
-        swExportPdfData = 0
+        swExportPdfData = 1
     End Enum
 
     Public Enum swExportDataSheetsToExport_e
-        swExportData_ExportSpecifiedSheets = 0
+        swExportData_ExportSpecifiedSheets = 3
     End Enum
 
     Public Enum swFileLoadWarning_e
