@@ -200,6 +200,9 @@ Partial Public Class SwAddin
         End While
     End Sub
 
+    Public Sub AttachSWEvents()
+    End Sub
+
     ' ドキュメントへの連結イベントハンドラ
     Public Function AttachModelDocEventHandler(ByVal modDoc As ModelDoc2) As Boolean
     End Function
