@@ -183,6 +183,10 @@ Partial Public Class SwAddin
 
 #Region " Event Methods "
 
+    Public Sub AttachSWEvents()
+
+    End Sub
+
     Public Sub AttachEventHandlers()
         AttachSWEvents()
 
