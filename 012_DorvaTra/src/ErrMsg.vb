@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 
-Module ErrMsg
+Public Module ErrMsg
     ''' <summary>
     ''' Returns the message for ErrNum, or shows it and returns "" when DispF is True. Unlisted
     ''' numbers give "". Only 1 and 6 set an icon and title; the rest show plain with an empty

@@ -330,7 +330,7 @@ Partial Friend Class Frm_TIFオプション
 
                 DLL_Msg = "! " & Fname & "　;" & ErrCall(20, False)
                 If DLL_Msg <> "" Then
-                    PrintLine(FileNo, "! " & DLL_Msg)
+                    PrintLine(FileNo, DLL_Msg)
                 Else
                     PrintLine(FileNo, "! " & Fname & "　;" & "変換エラー")
                 End If
@@ -484,9 +484,9 @@ Err_Close:
         ' Group 4 Fax works only with black-and-white images, so colour is forced back to black
         ' and white. The same rule is enforced in Combo1's handler, so the order of choices does
         ' not matter.
-        If Combo1.Text = "RGB ﾌﾙｶﾗｰ" And Combo2.Text = "Group 4 Fax" Then
+        If Combo1.Text = "RGB フルカラー" And Combo2.Text = "Group 4 Fax" Then
             MsgBox("Group 4 Fax 圧縮スキームは、白黒イメージへのみ適用できます。", MsgBoxStyle.Exclamation)
-            Combo1.Text = "白黒(ﾊｲﾚﾍﾞﾙ)"
+            Combo1.Text = "白黒 (ハイレベル)"
         End If
     End Sub
 
@@ -576,9 +576,9 @@ Err_Close:
     End Sub
 
     Private Sub Combo1_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Combo1.SelectedIndexChanged
-        If Combo1.Text = "RGB ﾌﾙｶﾗｰ" And Combo2.Text = "Group 4 Fax" Then
+        If Combo1.Text = "RGB フルカラー" And Combo2.Text = "Group 4 Fax" Then
             MsgBox("Group 4 Fax 圧縮スキームは、白黒イメージへのみ適用できます。", MsgBoxStyle.Exclamation)
-            Combo1.Text = "白黒(ﾊｲﾚﾍﾞﾙ)"
+            Combo1.Text = "白黒 (ハイレベル)"
         End If
     End Sub
 

@@ -53,9 +53,9 @@ Partial Friend Class Frm_TIFオプション
                 flPath = flPath & "\"
             End If
 
-            ' The last dot is used, so "a.b.SLDDRW" gives "a.b". Item text must contain a dot:
-            ' with none, Pos is 0 and Left is passed -1.
+            ' The last dot is used, so "a.b.SLDDRW" gives "a.b"; a name without a dot is used whole.
             Pos = InStrRev(DeskDir, ".")
+            If Pos = 0 Then Pos = Len(DeskDir) + 1
             flName = Microsoft.VisualBasic.Left(DeskDir, Pos - 1)
 
             ' Dir returns an empty string when nothing matches, so only an existing output file

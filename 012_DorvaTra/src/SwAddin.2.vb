@@ -247,6 +247,10 @@ Partial Public Class SwAddin
 
     End Sub
 
+    ' The template's hookup of the host's events (called by AttachEventHandlers); no host event is handled here.
+    Private Sub AttachSWEvents()
+    End Sub
+
     Public Function AttachModelDocEventHandler(ByVal modDoc As ModelDoc2) As Boolean
     End Function
 
