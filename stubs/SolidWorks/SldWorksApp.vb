@@ -19,6 +19,23 @@ Namespace SolidWorks.Interop.sldworks
         End Function
     End Class
 
+    ''' <summary>The host's main window (Frame): the items of a menu, for a document type.</summary>
+    Public Class HostFrame
+        Private ReadOnly app As SldWorksApp
+
+        Public Sub New(ByVal app As SldWorksApp)
+            Me.app = app
+        End Sub
+
+        Public Function GetSubMenus(ByVal DocType As Integer, ByVal MenuName As String) As Object
+            Return app.Menus.Where(Function(m) m.DocType = DocType AndAlso m.Parent = MenuName).Select(Function(m) CObj(m.Item)).ToArray()
+        End Function
+
+        Public Function GetSubMenuCount(ByVal DocType As Integer, ByVal MenuName As String) As Integer
+            Return CType(GetSubMenus(DocType, MenuName), Object()).Length
+        End Function
+    End Class
+
     <ComVisible(True), ProgId("SldWorks.Application")>
     Public Class SldWorksApp
         Implements SldWorks
@@ -61,6 +78,13 @@ Namespace SolidWorks.Interop.sldworks
         End Property
 
         '---- add-ins and menus
+        ''' <summary>The main window, late-bound by the parts: its menus as the add-ins registered them.</summary>
+        Public ReadOnly Property Frame() As Object Implements SldWorks.Frame
+            Get
+                Return New HostFrame(Me)
+            End Get
+        End Property
+
         Public Function LoadAddIn(ByVal FileName As String) As Integer Implements SldWorks.LoadAddIn
             Dim full = Path.GetFullPath(LocalPath(FileName))
             If AddIns.ContainsKey(full) Then Return 1

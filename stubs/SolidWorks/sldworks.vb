@@ -35,9 +35,13 @@ Namespace SolidWorks.Interop.sldworks
         Function GetExportFileData(ByVal FileType As Integer) As Object
         Function GetUserPreferenceStringListValue(ByVal UserPreference As Integer) As String
         Sub SetUserPreferenceStringListValue(ByVal UserPreference As Integer, ByVal Value As String)
+        ReadOnly Property Frame() As Object
     End Interface
 
     Public Interface ICommandManager
+    End Interface
+
+    Public Interface ModelView
     End Interface
 
     Public Interface ModelDoc2
