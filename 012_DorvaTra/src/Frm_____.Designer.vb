@@ -2,7 +2,7 @@
 ' part's list window (013_VeldeTra): only what the conversion jobs use. Toolbar1 keeps the indices the
 ' conversion code enables: 5 (hidden slot), 6 remove, 7 (hidden slot), 9 open in CAD.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class Frm_初期画面
+Partial Public Class Frm_初期画面
     Inherits System.Windows.Forms.Form
 
     <System.Diagnostics.DebuggerNonUserCode()> Public Sub New()

@@ -4,7 +4,7 @@
 ' adding files and folders, removing, opening in the CAD program, and the conversion dialog Frm_TIFオプション.
 Imports SolidWorks.Interop.swconst
 
-Partial Class Frm_初期画面
+Partial Public Class Frm_初期画面
 
     Dim SFCheck As Short
 
@@ -74,6 +74,7 @@ Partial Class Frm_初期画面
         P21 = ListView1.Items.Add(Strings.Mid(ffull, pos + 1))
         P21.SubItems.Add(Strings.Left(ffull, pos - 1))
         P21.SubItems.Add(FormatNumber(FileLen(ffull) / 1024, 0, TriState.False, TriState.False, TriState.True) & "　KB")
+        ListEnable()
     End Sub
 
     Private Function NameIsForDrawingFile(ByVal name As String) As Boolean
@@ -109,7 +110,6 @@ Partial Class Frm_初期画面
                 End If
             Next
             Call WriteValueString(INI_CvFile_Section, INI_CvFile_Path, strFolderPath, My.Application.Info.DirectoryPath & "\" & INI_FileName)
-            ListEnable()
         End If
     End Sub
 
@@ -124,7 +124,6 @@ Partial Class Frm_初期画面
         End If
         filesysobj = CreateObject("Scripting.FileSystemObject")
         AddFolder(filesysobj.GetFolder(FolderBrowserDialog1.SelectedPath), SFCheck = vbYes)
-        ListEnable()
     End Sub
 
     ''' <summary>Adds the drawings of a Scripting folder, and of its subfolders when SubFolders is True.</summary>
