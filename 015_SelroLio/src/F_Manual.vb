@@ -14,7 +14,7 @@ Public Class F_Manual
     ''' Declared without Unicode, so strings are marshalled as ANSI; the Japanese PDF name and its
     ''' folder must fit the system code page.
     ''' </summary>
-    Private Declare Function ShellExecute Lib "Shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal ipverb As String, ByVal lpfile As String, ByVal lpparameters As String, ByVal lpDirectory As String, ByVal nshowcmd As Integer) As Integer
+    Private Declare Function ShellExecute Lib "Shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As Integer, <MarshalAs(UnmanagedType.LPStr)> ByVal ipverb As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpfile As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpparameters As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpDirectory As String, ByVal nshowcmd As Integer) As Integer
     Private Const SW_SHOWNORMAL As Short = 1
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -47,7 +47,7 @@ Public Class F_Manual
 
         ' Strips the last two folders of the application folder, e.g. C:\Kit\Tool\addins becomes
         ' C:\Kit; tool DLLs are looked up under it.
-        ipath = My.Application.Info.DirectoryPath
+        ipath = Replace(My.Application.Info.DirectoryPath, "/", "\")
         p = InStrRev(ipath, "\")
         ipath = Microsoft.VisualBasic.Left(ipath, p - 1)
         p = InStrRev(ipath, "\")
@@ -375,7 +375,7 @@ Public Class F_Manual
         Else
             ' Same two-level strip as in the Shown handler, so built-in manuals sit beside the
             ' tool folders.
-            getPath = My.Application.Info.DirectoryPath
+            getPath = Replace(My.Application.Info.DirectoryPath, "/", "\")
             p = InStrRev(getPath, "\")
             getPath = Microsoft.VisualBasic.Left(getPath, p - 1)
             p = InStrRev(getPath, "\")

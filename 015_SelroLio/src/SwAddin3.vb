@@ -278,6 +278,7 @@ Partial Public Class SwAddin
 
     '↓↓【ヘルプ】マニュアル表示-------------Ver1.0.24--------------Ver1.0.22
     Sub PririmexDispManual() 'マニュアル表示
+        g_SWVer = CStr(CShort(Left(iSwApp.RevisionNumber(), 2)))
         Dim frmMnl As New F_Manual
         frmMnl.ShowDialog()
     End Sub
@@ -303,6 +304,9 @@ Partial Public Class SwAddin
             doc = doc.GetNext
         End While
 
+    End Sub
+
+    Public Sub AttachSWEvents()
     End Sub
 
     Function AttachModelDocEventHandler(ByVal modDoc As ModelDoc2) As Boolean
