@@ -121,7 +121,7 @@ Namespace SolidWorks.Interop.sldworks
             Selection.Clear()
         End Sub
 
-        Public ReadOnly Property SelectionManager() As SelectionMgr Implements ModelDoc2.SelectionManager
+        Public ReadOnly Property SelectionManager() As SelectionMgr Implements ModelDoc2.SelectionManager, ModelDoc.SelectionManager
             Get
                 Return Me
             End Get

@@ -89,7 +89,7 @@ Namespace SolidWorks.Interop.sldworks
         End Sub
     End Class
 
-    Public Class SwSheet
+    Partial Public Class SwSheet
         Implements Sheet
 
         Private ReadOnly doc As SwDocument
@@ -109,7 +109,7 @@ Namespace SolidWorks.Interop.sldworks
         Public Function GetProperties() As Object Implements Sheet.GetProperties
             Dim s = doc.Data.Find("Sheet", m_name)
             Dim v = Function(k As String, d As String) Val(If(s Is Nothing, d, s.GetValue(k, d)))
-            Return New Double() {v("Size", "6"), 0, 1, 1, 0, v("Width", "0.297"), v("Height", "0.21"), 1}
+            Return New Double() {v("Size", "6"), 0, v("Scale1", "1"), v("Scale2", "1"), 0, v("Width", "0.297"), v("Height", "0.21"), 1}
         End Function
     End Class
 

@@ -53,7 +53,7 @@ Namespace SolidWorks.Interop.sldworks
         Public Sub ViewZoomtofit2() Implements ModelDoc2.ViewZoomtofit2
         End Sub
 
-        Public ReadOnly Property SketchManager() As SketchManager Implements ModelDoc2.SketchManager
+        Public ReadOnly Property SketchManager() As SketchManager Implements ModelDoc2.SketchManager, ModelDoc.SketchManager
             Get
                 Return New SwSketchManager(Me)
             End Get
@@ -95,7 +95,7 @@ Namespace SolidWorks.Interop.sldworks
         End Sub
     End Class
 
-    Public Class SwSketchManager
+    Partial Public Class SwSketchManager
         Implements SketchManager
 
         Private ReadOnly doc As SwDocument
@@ -126,8 +126,13 @@ Namespace SolidWorks.Interop.sldworks
         End Property
 
         ''' <summary>Adds an entity line to the sketch being edited; its index, or -1 without one.</summary>
+        ''' <summary>The sketch being edited; in a drawing without one, the active sheet (see Annotations.vb).</summary>
+        Private Function Target() As DocSection
+            Return If(doc.ActiveSketch, doc.SheetSketch())
+        End Function
+
         Private Function Add(ByVal kind As String, ByVal v As Double()) As Integer
-            Dim s = doc.ActiveSketch
+            Dim s = Target()
             If s Is Nothing Then Return -1
             If SwSketch.Is2D(s) Then
                 For i = 2 To v.Length - 1 Step 3
@@ -145,14 +150,16 @@ Namespace SolidWorks.Interop.sldworks
         End Function
 
         Public Function CreateLine(ByVal X1 As Double, ByVal Y1 As Double, ByVal Z1 As Double, ByVal X2 As Double, ByVal Y2 As Double, ByVal Z2 As Double) As SketchSegment Implements SketchManager.CreateLine
-            Return If(Add("Line", {X1, Y1, Z1, X2, Y2, Z2}) < 0, Nothing, New SwSketchLine())
+            Dim i = Add("Line", {X1, Y1, Z1, X2, Y2, Z2})
+            Return If(i < 0, Nothing, New SwSketchLine(Target(), i))
         End Function
 
         ''' <summary>PointData: x,y,z of each point through which the spline passes (two points at least).</summary>
         Public Function CreateSpline(ByVal PointData As Object) As SketchSegment Implements SketchManager.CreateSpline
             Dim v = CType(PointData, IEnumerable).Cast(Of Object).Select(Function(o) CDbl(o)).ToArray()
             If v.Length < 6 OrElse v.Length Mod 3 <> 0 Then Return Nothing
-            Return If(Add("Spline", v) < 0, Nothing, New SwSketchSpline())
+            Dim i = Add("Spline", v)
+            Return If(i < 0, Nothing, New SwSketchSpline(Target(), i))
         End Function
     End Class
 
@@ -174,7 +181,7 @@ Namespace SolidWorks.Interop.sldworks
         End Function
 
         Public Shared Function Numbers(ByVal text As String) As Double()
-            Return text.Split(","c).Select(Function(t) Double.Parse(t, CultureInfo.InvariantCulture)).ToArray()
+            Return text.Split(";"c)(0).Split(","c).Select(Function(t) Double.Parse(t, CultureInfo.InvariantCulture)).ToArray()
         End Function
 
         ''' <summary>The sketch points: each Point, then each distinct end or fit point of the lines and splines; Nothing when none.</summary>
@@ -245,11 +252,19 @@ Namespace SolidWorks.Interop.sldworks
     End Class
 
     Public Class SwSketchLine
-        Implements SketchSegment, SketchLine
+        Inherits SwSketchSegment
+        Implements SketchLine
+        Public Sub New(ByVal section As DocSection, ByVal index As Integer)
+            MyBase.New(section, index)
+        End Sub
     End Class
 
     Public Class SwSketchSpline
-        Implements SketchSegment, SketchSpline
+        Inherits SwSketchSegment
+        Implements SketchSpline
+        Public Sub New(ByVal section As DocSection, ByVal index As Integer)
+            MyBase.New(section, index)
+        End Sub
     End Class
 
 End Namespace

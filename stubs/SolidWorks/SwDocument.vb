@@ -57,7 +57,7 @@ Namespace SolidWorks.Interop.sldworks
             Return If(i >= 0 AndAlso i + 1 < App.Documents.Count, App.Documents(i + 1), Nothing)
         End Function
 
-        Public ReadOnly Property Extension() As ModelDocExtension Implements ModelDoc2.Extension
+        Public ReadOnly Property Extension() As ModelDocExtension Implements ModelDoc2.Extension, DrawingDoc.Extension
             Get
                 Return Me
             End Get
@@ -207,7 +207,7 @@ Namespace SolidWorks.Interop.sldworks
             Return SaveAs4(NewName, 0, 0, 0, 0)
         End Function
 
-        Public Function SaveAs4(ByVal Name As String, ByVal Version As Integer, ByVal Options As Integer, ByRef Errors As Integer, ByRef Warnings As Integer) As Boolean Implements ModelDoc2.SaveAs4
+        Public Function SaveAs4(ByVal Name As String, ByVal Version As Integer, ByVal Options As Integer, ByRef Errors As Integer, ByRef Warnings As Integer) As Boolean Implements ModelDoc2.SaveAs4, DrawingDoc.SaveAs4
             Errors = 0
             Warnings = 0
             Dim local = LocalPath(Name)

@@ -41,6 +41,16 @@ Namespace SolidWorks.Interop.sldworks
     Public Interface ICommandManager
     End Interface
 
+    Public Interface Frame
+    End Interface
+
+    ''' <summary>The older document interface, which some parts still declare.</summary>
+    Public Interface ModelDoc
+        ReadOnly Property SelectionManager() As SelectionMgr
+        ReadOnly Property SketchManager() As SketchManager
+        Function GetFirstView() As Object
+    End Interface
+
     Public Interface ModelView
     End Interface
 
@@ -92,6 +102,7 @@ Namespace SolidWorks.Interop.sldworks
         Function FirstFeature() As Object
         Sub EditDelete()
         Function GetLayerManager() As Object
+        Function IsOpenedViewOnly() As Boolean
     End Interface
 
     Public Interface PartDoc
@@ -107,11 +118,42 @@ Namespace SolidWorks.Interop.sldworks
         Function GetSheetNames() As Object
         Function ActivateSheet(ByVal Name As String) As Boolean
         Function GetCurrentSheet() As Object
+        ReadOnly Property Extension() As ModelDocExtension
+        Function SaveAs4(ByVal Name As String, ByVal Version As Integer, ByVal Options As Integer, ByRef Errors As Integer, ByRef Warnings As Integer) As Boolean
+        Function CreateText2(ByVal TextString As String, ByVal X As Double, ByVal Y As Double, ByVal Z As Double, ByVal TextHeight As Double, ByVal TextAngle As Double) As Object
+        Sub SetLineColor(ByVal Color As Integer)
     End Interface
 
     Public Interface Sheet
         Function GetName() As String
         Function GetProperties() As Object
+        Function GetSize(ByRef Width As Double, ByRef Height As Double) As Integer
+        ReadOnly Property PageSetup() As Object
+    End Interface
+
+    Public Interface View
+        Function GetVisible() As Boolean
+        Property SuppressState() As Integer
+        Function GetNextView() As Object
+    End Interface
+
+    Public Interface Note
+        Function SetTextJustificationAtIndex(ByVal Index As Integer, ByVal Justification As Integer) As Boolean
+        Function GetAnnotation() As Object
+    End Interface
+
+    Public Interface Annotation
+        Function GetTextFormat(ByVal Index As Integer) As Object
+        Function Select3(ByVal AppendFlag As Boolean, ByVal Data As Object) As Boolean
+        Function SetTextFormat(ByVal Index As Integer, ByVal UseDoc As Boolean, ByVal TextFormat As Object) As Boolean
+    End Interface
+
+    Public Interface TextFormat
+        Property TypeFaceName() As String
+        Property LineSpacing() As Double
+    End Interface
+
+    Public Interface SelectData
     End Interface
 
     Public Interface LayerMgr
@@ -132,6 +174,8 @@ Namespace SolidWorks.Interop.sldworks
         Function CustomPropertyManager(ByVal ConfigName As String) As CustomPropertyManager
         Function SelectByID2(ByVal Name As String, ByVal Type As String, ByVal X As Double, ByVal Y As Double, ByVal Z As Double, ByVal Append As Boolean, ByVal Mark As Integer, ByVal Callout As Object, ByVal SelectOption As Integer) As Boolean
         Function SaveAs(ByVal Name As String, ByVal Version As Integer, ByVal Options As Integer, ByVal ExportData As Object, ByRef Errors As Integer, ByRef Warnings As Integer) As Boolean
+        Function GetUserPreferenceDouble(ByVal UserPreferenceValue As Integer, ByVal UserPreferenceOption As Integer) As Double
+        Function SetUserPreferenceDouble(ByVal UserPreferenceValue As Integer, ByVal UserPreferenceOption As Integer, ByVal Value As Double) As Boolean
     End Interface
 
     Public Interface SketchManager
@@ -141,6 +185,8 @@ Namespace SolidWorks.Interop.sldworks
         Function CreatePoint(ByVal X As Double, ByVal Y As Double, ByVal Z As Double) As SketchPoint
         Function CreateLine(ByVal X1 As Double, ByVal Y1 As Double, ByVal Z1 As Double, ByVal X2 As Double, ByVal Y2 As Double, ByVal Z2 As Double) As SketchSegment
         Function CreateSpline(ByVal PointData As Object) As SketchSegment
+        Property AutoInference() As Boolean
+        Function CreateCircleByRadius(ByVal XC As Double, ByVal YC As Double, ByVal Zc As Double, ByVal Radius As Double) As SketchSegment
     End Interface
 
     Public Interface Sketch
@@ -154,6 +200,8 @@ Namespace SolidWorks.Interop.sldworks
     End Interface
 
     Public Interface SketchSegment
+        Property Color() As Integer
+        Property Width() As Integer
     End Interface
 
     Public Interface SketchLine
@@ -198,6 +246,7 @@ Namespace SolidWorks.Interop.sldworks
 
     Public Interface SelectionMgr
         Function GetSelectedObject6(ByVal Index As Integer, ByVal Mark As Integer) As Object
+        Function CreateSelectData() As SelectData
     End Interface
 
     Public Interface Component2

@@ -59,12 +59,12 @@ Namespace SolidWorks.Interop.swconst
     End Enum
 
     Public Enum swDwgPaperSizes_e
-        swDwgPaperA0size = 0
-        swDwgPaperA1size = 1
-        swDwgPaperA2size = 2
-        swDwgPaperA3size = 3
-        swDwgPaperA4size = 4
-        swDwgPaperA4sizeVertical = 5
+        swDwgPaperA0size = 11
+        swDwgPaperA1size = 10
+        swDwgPaperA2size = 9
+        swDwgPaperA3size = 8
+        swDwgPaperA4size = 6
+        swDwgPaperA4sizeVertical = 7
     End Enum
 
     Public Enum swDwgTemplates_e
@@ -156,6 +156,11 @@ Namespace SolidWorks.Interop.swconst
         swTiffPrintDPI = 2
         swTiffPrintPaperSize = 3
         swTiffScreenOrPrintCapture = 4
+    End Enum
+
+    ''' <summary>The kit passes raw numbers only (014: 192); the member is the stand-in's own.</summary>
+    Public Enum swUserPreferenceDoubleValue_e
+        swUserPreferenceDoubleValue_Unnamed = 0
     End Enum
 
     Public Enum swUserPreferenceOption_e
