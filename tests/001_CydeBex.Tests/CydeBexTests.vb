@@ -57,6 +57,12 @@ Public Class CydeBexTests
     Private Function Open(ByVal workbook As String, Optional ByVal threeD As Boolean = False) As ModalCloser
         form = New CydeBex.Form1()
         form.Show()
+        Dim closer = ClickOpen(workbook)
+        If threeD Then Ctl(Of RadioButton)("RadioButton2").Checked = True
+        Return closer
+    End Function
+
+    Private Function ClickOpen(ByVal workbook As String) As ModalCloser
         Dim dlg = CType(GetType(CydeBex.Form1).GetProperty("OpenFileDialog1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), FileDialog)
         Dim fill As Action(Of Form) = Sub(f)
                                           FileDialogField(Of ComboBox)(dlg, "fileNameComboBox").Text = workbook
@@ -64,12 +70,15 @@ Public Class CydeBexTests
                                       End Sub
         Dim closer As New ModalCloser(fill)
         Ctl(Of Button)("Button3").PerformClick()
-        If threeD Then Ctl(Of RadioButton)("RadioButton2").Checked = True
         Return closer
     End Function
 
     Private Shared Function FileDialogField(Of T)(ByVal dlg As FileDialog, ByVal name As String) As T
         Return CType(GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), T)
+    End Function
+
+    Private Function Sheet() As Microsoft.Office.Interop.Excel.Worksheet
+        Return CType(GetType(CydeBex.Form1).GetField("xlSheet", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), Microsoft.Office.Interop.Excel.Worksheet)
     End Function
 
     Private Shared Function Sketch(ByVal doc As SwDocument, ByVal name As String) As DocSection
@@ -141,8 +150,7 @@ Public Class CydeBexTests
         Dim wb = Book(Rows3)
         Using closer = Open(wb, True)
             ' The user edits the sheet in Excel meanwhile.
-            Dim sheet = CType(GetType(CydeBex.Form1).GetField("xlSheet", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), Microsoft.Office.Interop.Excel.Worksheet)
-            sheet.Cells(2, 1).Value = 11
+            Sheet().Cells(2, 1).Value = 11
             Ctl(Of Button)("Button2").PerformClick()
         End Using
         Assert.True(form.IsDisposed)
@@ -156,6 +164,20 @@ Public Class CydeBexTests
         form = New CydeBex.Form1()
         form.Show()
         Assert.True(Ctl(Of RadioButton)("RadioButton2").Checked)
+    End Sub
+
+    <Fact>
+    Public Sub OpeningTheNextWorkbookSavesThePreviousOneBack()
+        Dim first = Book(Rows3)
+        Dim second = Path.Combine(dir, "second.xlsx")
+        File.Copy(first, second)
+        Open(first).Dispose()
+        Sheet().Cells(3, 2).Value = 55
+        ClickOpen(second).Dispose()
+        Assert.Equal("second.xlsx", Ctl(Of TextBox)("TextBox1").Text)
+        Using saved As New XLWorkbook(first)
+            Assert.Equal(55.0, saved.Worksheet(1).Cell(3, 2).Value.GetNumber())
+        End Using
     End Sub
 
     '---- rules and error paths
