@@ -20,7 +20,7 @@ Public Class frmSentaku
         Dim i, MaxLine As Integer
 
         '選択スタックをクリア
-        swModel = swApplication.ActiveDoc
+        swModel = mKosa.swApplication.ActiveDoc
         i = 0
         MaxLine = ListView1.Items.Count
         Do While i < MaxLine
@@ -64,7 +64,7 @@ Public Class frmSentaku
         Dim i, MaxLine As Integer
 
         '選択スタックをクリア
-        swModel = swApplication.ActiveDoc
+        swModel = mKosa.swApplication.ActiveDoc
         i = 0
         MaxLine = ListView1.Items.Count
         Do While i < MaxLine
@@ -117,7 +117,7 @@ Public Class frmSentaku
         Dim swModel As SolidWorks.Interop.sldworks.ModelDoc2
 
         ' Runs on every close, so it needs a document to still be active at that point.
-        swModel = swApplication.ActiveDoc
+        swModel = mKosa.swApplication.ActiveDoc
 
         '注釈非表示
         If g_Hensu.g_DispAnn = False Then

@@ -53,7 +53,7 @@ Module mKosa
     Public Function ChangeDimValtoSK(swPartDoc As ModelDoc2, DisplayDimObj As DisplayDimension, _
             ConfBSNameStr As String, ConfKSNameStr As String) As Double
         ' Resets the dimension to the value stored in the base configuration, writing it into the
-        ' active configuration only, and removes the suffix text that carries the rate label.
+        ' active configuration only, and removes the text above the dimension that carries the rate label.
         ' ConfKSNameStr is not read.
         Dim DimObj As Dimension ''寸法オブジェクト
         Dim DimSKVal As Double '寸法表示値
@@ -71,7 +71,7 @@ Module mKosa
         bool = DimObj.SetSystemValue3(DimSKVal, swSetValueInConfiguration_e.swThisConfiguration, Nothing)
 
         ''公差クリア
-        DisplayDimObj.SetText(swDimensionTextParts_e.swDimensionTextSuffix, "")
+        DisplayDimObj.SetText(swDimensionTextParts_e.swDimensionTextCalloutAbove, "")
 
         Return DimSKVal
     End Function
@@ -614,7 +614,7 @@ TyoHuku:
                     DimObjLine = dimVar.GetDimension ''寸法オブジェクト取得
                 Loop
                 If g_Hensu.g_Kosa <> 200 Then ''公差クリア
-                    dimVar.SetText(swDimensionTextParts_e.swDimensionTextSuffix, "") ''既存の公差をクリア
+                    dimVar.SetText(swDimensionTextParts_e.swDimensionTextCalloutAbove, "") ''既存の公差をクリア
                     swActiveDoc.Rebuild(2) ''再構築
                 End If
             Next
@@ -720,7 +720,7 @@ TyoHuku:
                     konfKNa = Mid(confTKName, StrTab + 1)
                     ' Rate label: g_Kosa 75 gives "公差率:0.75". CStr uses the current culture's
                     ' decimal separator.
-                    dimVar.SetText(swDimensionTextParts_e.swDimensionTextSuffix, "公差率:" & konfNum)
+                    dimVar.SetText(swDimensionTextParts_e.swDimensionTextCalloutAbove, "公差率:" & konfNum)
                     ' The shifted value is written into the active working configuration only.
                     ret = DimObjLine.SetSystemValue3(toVal1, swSetValueInConfiguration_e.swThisConfiguration, Nothing) '設定値の設定
                     ifType = dimVar.GetType
@@ -735,7 +735,7 @@ TyoHuku:
                     End If
                 Else
                     swSelBoolean = swActiveDoc.ShowConfiguration2(g_Hensu.g_ConfKSNameStr)
-                    dimVar.SetText(swDimensionTextParts_e.swDimensionTextSuffix, "")
+                    dimVar.SetText(swDimensionTextParts_e.swDimensionTextCalloutAbove, "")
                 End If
                 ' Limits read at 617 are written back after the value change.
                 swSelBoolean = DimObjLine.SetToleranceValues(tolval(0), tolval(1))
@@ -782,7 +782,7 @@ objEnd:
     End Sub
 
     ''' <summary>
-    ''' Clears the suffix text of every toleranced dimension except in features of type
+    ''' Clears the text above every toleranced dimension except in features of type
     ''' ProfileFeature. When a working configuration is active, the base one is shown during the
     ''' clearing and the working one is shown again afterwards.
     ''' </summary>
@@ -825,8 +825,8 @@ objEnd:
                 ObjTol = dimVar.Tolerance
                 objLName = strFeat.GetTypeName
                 If ObjTol.Type <> swTolType_e.swTolNONE And objLName <> "ProfileFeature" Then ''公差があるとき
-                    If vDimension.GetText(swDimensionTextParts_e.swDimensionTextSuffix) <> "" Then
-                        vDimension.SetText(swDimensionTextParts_e.swDimensionTextSuffix, "")
+                    If vDimension.GetText(swDimensionTextParts_e.swDimensionTextCalloutAbove) <> "" Then
+                        vDimension.SetText(swDimensionTextParts_e.swDimensionTextCalloutAbove, "")
                     End If
                 End If
                 vDimension = strFeat.GetNextDisplayDimension(vDimension)

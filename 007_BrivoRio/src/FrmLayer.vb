@@ -53,7 +53,8 @@ Partial Friend Class FrmLayer
         Dim errors As Long
         Dim warnings As Long
         Dim K As Object
-        ' Each run gets a fresh table of 1001 name slots, 0 to 1000.
+        ' Each run gets a fresh table of 1001 name slots, 0 to 1000. The table and its count HI are kept over
+        ' the two passes below, so that a name seen in the first pass keeps its layer number in the second.
         CPNA = New Object(1000) {}
         If OptL3.Checked Then
             ' Custom-property naming needs a property name. Blank or spaces-only input stops here
@@ -186,7 +187,6 @@ Partial Friend Class FrmLayer
         swView = swDraw.GetFirstView
         pLayerMgr = swDraw.GetLayerManager
         If SWOpt11 = 16 Then '2007以前
-            HI = 0
             While Not swView Is Nothing
                 '3Dビューの移動
                 SpriteID = swView.SetDisplayMode3(False, _
@@ -223,7 +223,6 @@ Partial Friend Class FrmLayer
         Else
             '2017以降
             If SaveNam = True Then
-                HI = 0
                 While Not swView Is Nothing
                     '3Dビューの移動
                     SpriteID = swView.SetDisplayMode3(False, _

@@ -38,7 +38,7 @@ Namespace SolidWorks.Interop.sldworks
         End Function
 
         ''' <summary>The first [View] of the active sheet; Nothing when it has none.</summary>
-        Public Function GetFirstView() As Object Implements ModelDoc.GetFirstView
+        Public Function GetFirstView() As Object Implements ModelDoc.GetFirstView, DrawingDoc.GetFirstView
             Dim first = SheetNames()(0)
             Dim views = Data.FindAll("View").Where(Function(v) v.GetValue("Sheet", first) = ActiveSheetName()).ToList()
             Return If(views.Count = 0, Nothing, New SwView(Me, views, 0))

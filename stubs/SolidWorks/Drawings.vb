@@ -67,7 +67,7 @@ Namespace SolidWorks.Interop.sldworks
             Return New SwSheet(Me, ActiveSheetName())
         End Function
 
-        Public Function GetLayerManager() As Object Implements ModelDoc2.GetLayerManager
+        Public Function GetLayerManager() As Object Implements ModelDoc2.GetLayerManager, DrawingDoc.GetLayerManager
             Return New SwLayerMgr(Me)
         End Function
 

@@ -36,6 +36,7 @@ Namespace SolidWorks.Interop.sldworks
 
         Public Function SelectByID2(ByVal Name As String, ByVal Type As String, ByVal X As Double, ByVal Y As Double, ByVal Z As Double, ByVal Append As Boolean, ByVal Mark As Integer, ByVal Callout As Object, ByVal SelectOption As Integer) As Boolean Implements ModelDocExtension.SelectByID2
             If Not Append Then Selection.Clear()
+            If UCase(Type) = "DIMENSION" Then Return SelectDimension(Name, Append)
             Dim found As Boolean
             Select Case UCase(Type)
                 Case "PLANE" : found = PlaneNames().Contains(Name)

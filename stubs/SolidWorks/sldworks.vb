@@ -103,6 +103,12 @@ Namespace SolidWorks.Interop.sldworks
         Sub EditDelete()
         Function GetLayerManager() As Object
         Function IsOpenedViewOnly() As Boolean
+        Function IFirstFeature() As Feature
+        Function FeatureByName(ByVal Name As String) As Object
+        Function AddConfiguration3(ByVal Name As String, ByVal Comment As String, ByVal AlternateName As String, ByVal Options As Integer) As Configuration
+        Sub Rebuild(ByVal Options As Integer)
+        Function GetUserPreferenceToggle(ByVal UserPreferenceValue As Integer) As Boolean
+        Sub SetUserPreferenceToggle(ByVal UserPreferenceValue As Integer, ByVal OnFlag As Boolean)
     End Interface
 
     Public Interface PartDoc
@@ -122,6 +128,9 @@ Namespace SolidWorks.Interop.sldworks
         Function SaveAs4(ByVal Name As String, ByVal Version As Integer, ByVal Options As Integer, ByRef Errors As Integer, ByRef Warnings As Integer) As Boolean
         Function CreateText2(ByVal TextString As String, ByVal X As Double, ByVal Y As Double, ByVal Z As Double, ByVal TextHeight As Double, ByVal TextAngle As Double) As Object
         Sub SetLineColor(ByVal Color As Integer)
+        Function GetFirstView() As Object
+        Function GetLayerManager() As Object
+        Function EditRebuild() As Boolean
     End Interface
 
     Public Interface Sheet
@@ -135,6 +144,18 @@ Namespace SolidWorks.Interop.sldworks
         Function GetVisible() As Boolean
         Property SuppressState() As Integer
         Function GetNextView() As Object
+        ReadOnly Property Type() As Integer
+        Function LoadModel() As Boolean
+        ReadOnly Property RootDrawingComponent() As DrawingComponent
+        Function SetDisplayMode3(ByVal UseParent As Boolean, ByVal Mode As Integer, ByVal Facetted As Boolean, ByVal Edges As Boolean) As Boolean
+    End Interface
+
+    Public Interface DrawingComponent
+        Function GetChildrenCount() As Integer
+        Function GetChildren() As Object
+        ReadOnly Property Component() As Component2
+        ReadOnly Property Name() As String
+        Property Layer() As String
     End Interface
 
     Public Interface Note
@@ -160,6 +181,7 @@ Namespace SolidWorks.Interop.sldworks
         Function GetLayerList() As Object
         Function GetLayer(ByVal Name As String) As Object
         Function DeleteLayer(ByVal Name As String) As Boolean
+        Function AddLayer(ByVal Name As String, ByVal Description As String, ByVal Color As Integer, ByVal Style As Integer, ByVal Width As Integer) As Boolean
     End Interface
 
     Public Interface Layer
@@ -176,6 +198,7 @@ Namespace SolidWorks.Interop.sldworks
         Function SaveAs(ByVal Name As String, ByVal Version As Integer, ByVal Options As Integer, ByVal ExportData As Object, ByRef Errors As Integer, ByRef Warnings As Integer) As Boolean
         Function GetUserPreferenceDouble(ByVal UserPreferenceValue As Integer, ByVal UserPreferenceOption As Integer) As Double
         Function SetUserPreferenceDouble(ByVal UserPreferenceValue As Integer, ByVal UserPreferenceOption As Integer, ByVal Value As Double) As Boolean
+        Function GetUserPreferenceInteger(ByVal UserPreferenceValue As Integer, ByVal UserPreferenceOption As Integer) As Integer
     End Interface
 
     Public Interface SketchManager
@@ -247,6 +270,9 @@ Namespace SolidWorks.Interop.sldworks
     Public Interface SelectionMgr
         Function GetSelectedObject6(ByVal Index As Integer, ByVal Mark As Integer) As Object
         Function CreateSelectData() As SelectData
+        Function GetSelectedObjectCount() As Integer
+        Function GetSelectedObjectType2(ByVal Index As Integer) As Integer
+        Function GetSelectedObject4(ByVal Index As Integer) As Object
     End Interface
 
     Public Interface Component2
@@ -268,6 +294,46 @@ Namespace SolidWorks.Interop.sldworks
         ReadOnly Property Name() As String
         Function GetTypeName2() As String
         Function GetNextFeature() As Object
+        Function GetTypeName() As String
+        Function GetFirstDisplayDimension() As Object
+        Function GetNextDisplayDimension(ByVal DispDim As Object) As Object
+    End Interface
+
+    Public Interface DisplayDimension
+        Function GetDimension() As Dimension
+        Function [GetType]() As Integer
+        Function GetUnits() As Integer
+        Function GetText(ByVal WhichText As Integer) As String
+        Sub SetText(ByVal WhichText As Integer, ByVal Text As String)
+        Function GetPrimaryPrecision2() As Integer
+        Function GetPrimaryTolPrecision() As Integer
+        Function GetPrimaryTolPrecision2() As Integer
+        Function GetAlternatePrecision() As Integer
+        Function GetAlternateTolPrecision() As Integer
+        Function SetPrecision(ByVal UseDoc As Boolean, ByVal Primary As Integer, ByVal Alternate As Integer, ByVal PrimaryTol As Integer, ByVal AlternateTol As Integer) As Boolean
+    End Interface
+
+    Public Interface Dimension
+        ReadOnly Property FullName() As String
+        Property Value() As Double
+        Function GetSystemValue2(ByVal Config_Name As String) As Double
+        Function SetSystemValue3(ByVal NewValue As Double, ByVal WhichConfigurations As Integer, ByVal Config_Names As Object) As Integer
+        ReadOnly Property Tolerance() As DimensionTolerance
+        Function GetToleranceType() As Integer
+        Function SetToleranceValues(ByVal TolMin As Double, ByVal TolMax As Double) As Boolean
+        Function IsReference() As Boolean
+        ReadOnly Property [ReadOnly]() As Boolean
+        ReadOnly Property DrivenState() As Integer
+    End Interface
+
+    Public Interface IDimensionTolerance
+        ReadOnly Property Type() As Integer
+        Function GetMaxValue() As Double
+        Function GetMinValue() As Double
+    End Interface
+
+    Public Interface DimensionTolerance
+        Inherits IDimensionTolerance
     End Interface
 
     Public Interface ConfigurationManager

@@ -21,17 +21,20 @@ Namespace SolidWorks.Interop.swconst
         swCustomInfoYesOrNo = 11
     End Enum
 
+    ' 005 compares dimension states, tolerance types (4 symmetric), text parts (3 above), dimension types (3 angular),
+    ' set-value options (1) and document toggles (31, 32) with plain numbers too: the host's values.
     Public Enum swDimensionDrivenState_e
-        swDimensionDriven = 0
-        swDimensionNotDriven = 1
+        swDimensionDriven = 1
+        swDimensionNotDriven = 2
     End Enum
 
     Public Enum swDimensionTextParts_e
         swDimensionTextSuffix = 2
+        swDimensionTextCalloutAbove = 3
     End Enum
 
     Public Enum swDimensionType_e
-        swAngular = 0
+        swAngular = 3
     End Enum
 
     Public Enum swDisplayMode_e
@@ -56,6 +59,8 @@ Namespace SolidWorks.Interop.swconst
         swDrawingProjectedView = 2
         swDrawingSectionView = 3
         swDrawingStandardView = 4
+        swDrawingSheet = 5
+        swDrawingAuxiliaryView = 6
     End Enum
 
     Public Enum swDwgPaperSizes_e
@@ -88,7 +93,7 @@ Namespace SolidWorks.Interop.swconst
     End Enum
 
     Public Enum swLengthUnit_e
-        swMETER = 0
+        swMETER = 2
     End Enum
 
     Public Enum swMessageBoxBtn_e
@@ -115,11 +120,11 @@ Namespace SolidWorks.Interop.swconst
     End Enum
 
     Public Enum swSelectType_e
-        swSelDIMENSIONS = 0
+        swSelDIMENSIONS = 14
     End Enum
 
     Public Enum swSetValueInConfiguration_e
-        swThisConfiguration = 0
+        swThisConfiguration = 1
     End Enum
 
     Public Enum swSummInfoField_e
@@ -135,19 +140,19 @@ Namespace SolidWorks.Interop.swconst
     End Enum
 
     Public Enum swTolType_e
-        swTolBASIC = 0
-        swTolBILAT = 1
-        swTolBLOCK = 2
-        swTolFIT = 3
-        swTolFITTOLONLY = 4
-        swTolFITWITHTOL = 5
-        swTolGENERAL = 6
-        swTolLIMIT = 7
-        swTolMAX = 8
-        swTolMETRIC = 9
-        swTolMIN = 10
-        swTolNONE = 11
-        swTolSYMMETRIC = 12
+        swTolBASIC = 1
+        swTolBILAT = 2
+        swTolBLOCK = 10
+        swTolFIT = 7
+        swTolFITTOLONLY = 9
+        swTolFITWITHTOL = 8
+        swTolGENERAL = 11
+        swTolLIMIT = 3
+        swTolMAX = 6
+        swTolMETRIC = 7
+        swTolMIN = 5
+        swTolNONE = 0
+        swTolSYMMETRIC = 4
     End Enum
 
     Public Enum swUserPreferenceIntegerValue_e
@@ -176,8 +181,8 @@ Namespace SolidWorks.Interop.swconst
     End Enum
 
     Public Enum swUserPreferenceToggle_e
-        swDisplayAnnotations = 0
-        swDisplayFeatureDimensions = 1
+        swDisplayAnnotations = 31
+        swDisplayFeatureDimensions = 32
         swLoadStructuredFromSLDASM = 2
         swPDFExportEmbedFonts = 3
         swPDFExportHighQuality = 4
