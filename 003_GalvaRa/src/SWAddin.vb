@@ -218,6 +218,10 @@ Partial Public Class SwAddin
         End While
     End Sub
 
+    Public Sub AttachSWEvents()
+
+    End Sub
+
     Function AttachModelDocEventHandler(ByVal modDoc As ModelDoc2) As Boolean
 
     End Function

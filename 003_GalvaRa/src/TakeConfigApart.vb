@@ -293,7 +293,7 @@ ErrorHandler:
 
     End Function
 
-    Public Sub ConModDisp(ByRef strCaption As String, ByRef bDisp As Boolean)
+    Public Sub ConModDisp(ByRef strCaption As String, Optional ByRef bDisp As Boolean = False)
         On Error GoTo ErrorHandler
         Dim varPos As Integer
         Dim varRowcount As Integer

@@ -318,8 +318,8 @@ ErrorHandler:
 
                 intCuntMode = InStr(node1.Nodes(j).Text, "[")
 
-                tmpNodeName = Left(node1.Nodes(j).Text, intCuntMode - 1)
-                tmpNodeText = Right(node1.Nodes(j).Text, Len(node1.Nodes(j).Text) - intCuntMode)
+                tmpNodeName = Strings.Left(node1.Nodes(j).Text, intCuntMode - 1)
+                tmpNodeText = Strings.Right(node1.Nodes(j).Text, Len(node1.Nodes(j).Text) - intCuntMode)
 
                 ' When the text has "→", the output name is what follows it, skipping the one
                 ' space cmdModify puts after the arrow. For "A[P] → B", the arrow is at 6 and the
@@ -327,7 +327,7 @@ ErrorHandler:
                 intCuntMode = InStr(node1.Nodes(j).Text, "→")
 
                 If intCuntMode > 0 Then
-                    tmpNodeNameSkt = Right(.Nodes(j).Text, Len(.Nodes(j).Text) - intCuntMode - 1) & ".sldprt"
+                    tmpNodeNameSkt = Strings.Right(.Nodes(j).Text, Len(.Nodes(j).Text) - intCuntMode - 1) & ".sldprt"
                 Else
                     'tmpNodeName(Configuration名).sldprt
                     tmpNodeNameSkt = tmpNodeName & ".sldprt"
@@ -399,14 +399,14 @@ ErrorHandler:
                 '当該ノードチェック判定
                 intCuntMode = InStr(node1.Nodes(j).Text, "[")
 
-                tmpNodeName = Left(node1.Nodes(j).Text, intCuntMode - 1)
+                tmpNodeName = Strings.Left(node1.Nodes(j).Text, intCuntMode - 1)
 
-                tmpNodeText = Right(node1.Nodes(j).Text, Len(node1.Nodes(j).Text) - intCuntMode)
+                tmpNodeText = Strings.Right(node1.Nodes(j).Text, Len(node1.Nodes(j).Text) - intCuntMode)
 
                 intCuntMode = InStr(node1.Nodes(j).Text, "→")
 
                 If intCuntMode > 0 Then
-                    tmpNodeNameSkt = Right(.Nodes(j).Text, Len(.Nodes(j).Text) - intCuntMode - 1) & ".sldprt"
+                    tmpNodeNameSkt = Strings.Right(.Nodes(j).Text, Len(.Nodes(j).Text) - intCuntMode - 1) & ".sldprt"
                 Else
                     'tmpNodeName(Configuration名).sldprt
                     tmpNodeNameSkt = tmpNodeName & ".sldprt"
@@ -527,9 +527,9 @@ ErrorHandler:
 			ptr = InStrRev(tvConfig.Nodes.Item(1).Name, ".")
 			If ptr > 0 Then
                 If varText = "" Then
-                    tvConfig.Nodes.Item(1).Text = Left(tvConfig.Nodes.Item(1).Name, ptr - 1) & "ｺﾝﾌｨｷﾞｭﾚｰｼｮﾝ"
+                    tvConfig.Nodes.Item(1).Text = Strings.Left(tvConfig.Nodes.Item(1).Name, ptr - 1) & "ｺﾝﾌｨｷﾞｭﾚｰｼｮﾝ"
                 Else
-                    tvConfig.Nodes.Item(1).Text = Left(tvConfig.Nodes.Item(1).Name, ptr - 1) & "ｺﾝﾌｨｷﾞｭﾚｰｼｮﾝ" & " → " & varText
+                    tvConfig.Nodes.Item(1).Text = Strings.Left(tvConfig.Nodes.Item(1).Name, ptr - 1) & "ｺﾝﾌｨｷﾞｭﾚｰｼｮﾝ" & " → " & varText
                 End If
 			Else
                 If varText = "" Then
@@ -542,9 +542,9 @@ ErrorHandler:
 			Posi = InStrRev(HzNode.Name, ".")
 			If Posi > 0 Then
                 If varText = "" Then
-                    HzNode.Text = Left(HzNode.Name, Posi - 1) & "[" & tvConfig.Nodes.Item(0).Name & "]"
+                    HzNode.Text = Strings.Left(HzNode.Name, Posi - 1) & "[" & tvConfig.Nodes.Item(0).Name & "]"
                 Else
-                    HzNode.Text = Left(HzNode.Name, Posi - 1) & "[" & tvConfig.Nodes.Item(0).Name & "]" & " → " & varText
+                    HzNode.Text = Strings.Left(HzNode.Name, Posi - 1) & "[" & tvConfig.Nodes.Item(0).Name & "]" & " → " & varText
                 End If
 			Else
                 If varText = "" Then
@@ -713,7 +713,7 @@ ErrorHandler:
 		ptr = InStr(varText, "→")
 		If ptr > 0 Then
             '2015.1.15
-            txtOutputFilename.Text = Right(varText, Len(varText) - ptr - 1)
+            txtOutputFilename.Text = Strings.Right(varText, Len(varText) - ptr - 1)
         Else
             txtOutputFilename.Text = ""
         End If
@@ -860,7 +860,7 @@ ErrorHandler:
         If InStr(ptr, "←") > 0 Then
             ' "←" is a single character, so Right(ptr, Len - 1) removes just the marker and
             ' restores the row number.
-            fgConfigProp.Rows(e.RowIndex).HeaderCell.Value = Right(ptr, Len(ptr) - 1)
+            fgConfigProp.Rows(e.RowIndex).HeaderCell.Value = Strings.Right(ptr, Len(ptr) - 1)
         Else
             fgConfigProp.Rows(e.RowIndex).HeaderCell.Value = "←" & ptr
         End If
@@ -883,11 +883,11 @@ ErrorHandler:
         ' Both tests read ptr as it was before the click, so one click swaps "←" and "→" exactly
         ' once. A header with neither arrow is left as it is.
         If InStr(ptr, "←") > 0 Then
-            fgUserDefProp.Rows(e.RowIndex).HeaderCell.Value = "→" & Right(ptr, Len(ptr) - 1)
+            fgUserDefProp.Rows(e.RowIndex).HeaderCell.Value = "→" & Strings.Right(ptr, Len(ptr) - 1)
         End If
 
         If InStr(ptr, "→") > 0 Then
-            fgUserDefProp.Rows(e.RowIndex).HeaderCell.Value = "←" & Right(ptr, Len(ptr) - 1)
+            fgUserDefProp.Rows(e.RowIndex).HeaderCell.Value = "←" & Strings.Right(ptr, Len(ptr) - 1)
         End If
 
     End Sub

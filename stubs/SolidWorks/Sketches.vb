@@ -42,6 +42,7 @@ Namespace SolidWorks.Interop.sldworks
                 Case "PLANE" : found = PlaneNames().Contains(Name)
                 Case "SKETCH" : found = Data.Find("Sketch", Name) IsNot Nothing
                 Case "COMPONENT" : found = FindComponent(Name) IsNot Nothing
+                Case "CONFIGURATIONS" : found = ConfigurationNames().Contains(Name)
             End Select
             If found Then Selection.Add(New KeyValuePair(Of String, String)(UCase(Type), Name))
             Return found

@@ -103,12 +103,18 @@ Namespace SolidWorks.Interop.sldworks
         Sub EditDelete()
         Function GetLayerManager() As Object
         Function IsOpenedViewOnly() As Boolean
+        Sub Lock()
+        Sub UnLock()
+        Function DeleteConfiguration(ByVal ConfigurationName As String) As Boolean
         Function IFirstFeature() As Feature
         Function FeatureByName(ByVal Name As String) As Object
         Function AddConfiguration3(ByVal Name As String, ByVal Comment As String, ByVal AlternateName As String, ByVal Options As Integer) As Configuration
         Sub Rebuild(ByVal Options As Integer)
         Function GetUserPreferenceToggle(ByVal UserPreferenceValue As Integer) As Boolean
         Sub SetUserPreferenceToggle(ByVal UserPreferenceValue As Integer, ByVal OnFlag As Boolean)
+    End Interface
+
+    Public Interface DesignTable
     End Interface
 
     Public Interface PartDoc
@@ -194,6 +200,7 @@ Namespace SolidWorks.Interop.sldworks
 
     Public Interface ModelDocExtension
         Function CustomPropertyManager(ByVal ConfigName As String) As CustomPropertyManager
+        Function HasDesignTable() As Boolean
         Function SelectByID2(ByVal Name As String, ByVal Type As String, ByVal X As Double, ByVal Y As Double, ByVal Z As Double, ByVal Append As Boolean, ByVal Mark As Integer, ByVal Callout As Object, ByVal SelectOption As Integer) As Boolean
         Function SaveAs(ByVal Name As String, ByVal Version As Integer, ByVal Options As Integer, ByVal ExportData As Object, ByRef Errors As Integer, ByRef Warnings As Integer) As Boolean
         Function GetUserPreferenceDouble(ByVal UserPreferenceValue As Integer, ByVal UserPreferenceOption As Integer) As Double
@@ -265,6 +272,8 @@ Namespace SolidWorks.Interop.sldworks
         Function GetParent() As Configuration
         Function GetRootComponent() As Component2
         Function GetChildren() As Object
+        Property Comment() As String
+        Property Description() As String
     End Interface
 
     Public Interface SelectionMgr
@@ -338,6 +347,7 @@ Namespace SolidWorks.Interop.sldworks
 
     Public Interface ConfigurationManager
         ReadOnly Property ActiveConfiguration() As Configuration
+        Function AddConfiguration(ByVal Name As String, ByVal Comment As String, ByVal AlternateName As String, ByVal Options As Integer, ByVal ParentConfigName As String, ByVal Description As String) As Configuration
     End Interface
 
     Public Interface FeatureManager

@@ -127,12 +127,13 @@ Namespace SolidWorks.Interop.swconst
         swThisConfiguration = 1
     End Enum
 
+    ' 003 reads the fields by number (0 to 4 as title, subject, author, keywords, comment): the host's values.
     Public Enum swSummInfoField_e
-        swSumInfoAuthor = 0
-        swSumInfoComment = 1
-        swSumInfoKeywords = 2
-        swSumInfoSubject = 3
-        swSumInfoTitle = 4
+        swSumInfoAuthor = 2
+        swSumInfoComment = 4
+        swSumInfoKeywords = 3
+        swSumInfoSubject = 1
+        swSumInfoTitle = 0
     End Enum
 
     Public Enum swTextJustification_e
