@@ -134,10 +134,11 @@ Module ConvertFile
             End If
             If count = 1 Then
                 If g_opSP = 0 And Dstyle = ".tif" Then
-                    If g_Multi = 0 Then
+                    If g_Multi <> 2 Then
                         ' Set just before the save, so each file, and each sheet in the per-sheet
                         ' loop, gets the values of the sheet being saved rather than those left
-                        ' from the previous one.
+                        ' from the previous one. A one-sheet drawing in per-sheet mode (g_Multi 1)
+                        ' is saved here too; only the one-file mode (2) keeps the preference.
                         FrameName = swDraw.GetCurrentSheet
                         Pro = FrameName.GetProperties
                         sp_Unit = Pro(0)

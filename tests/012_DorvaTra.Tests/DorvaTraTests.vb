@@ -24,7 +24,15 @@ Public Class DorvaTraTests
         Directory.CreateDirectory(dir)
         iniBefore = File.ReadAllBytes(iniPath)
         Environment.SetEnvironmentVariable("SWNATIVE_SHELL_LOG", shellLog)
-        Registry.CurrentUser.DeleteSubKeyTree("Software\CKIT\BTKIT0010100SWCK2010", False)
+        ClearLicenceKey()
+    End Sub
+
+    ''' <summary>The licence and version-message state (other test runs may touch it at the same time).</summary>
+    Private Shared Sub ClearLicenceKey()
+        Try
+            Registry.CurrentUser.DeleteSubKeyTree("Software\CKIT\BTKIT0010100SWCK2010", False)
+        Catch ex As IOException
+        End Try
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -64,17 +72,54 @@ Public Class DorvaTraTests
         main.Text1.Text = outDir
     End Sub
 
-    ''' <summary>Chooses 変換実行; the settings dialog is filled by setup (late-bound: the dialog class is the
-    ''' part's own) and confirmed with OK; later message boxes get the answers given.</summary>
-    Private Function Convert(ByVal setup As Action(Of Object), ByVal ParamArray answers As Object()) As ModalCloser
-        Dim fill As Action(Of Form) = Sub(f)
-                                          Dim dlg As Object = f
-                                          setup(dlg)
-                                          f.BeginInvoke(New Action(Sub() dlg.OkCmd.PerformClick()))
-                                      End Sub
-        Dim closer As New ModalCloser({CObj(fill)}.Concat(answers).ToArray())
+    ''' <summary>Chooses 変換実行: the settings dialog (the part's own class, so late-bound) is filled by setup and
+    ''' confirmed with OK (or left with Cancel); the message boxes that follow get the answers given, then OK.</summary>
+    Private Function Convert(ByVal setup As Action(Of Object), ByVal ParamArray answers As DialogResult()) As ModalCloser
+        Return Dialog(setup, True, answers)
+    End Function
+
+    Private Function Dialog(ByVal setup As Action(Of Object), ByVal clickOk As Boolean, ByVal ParamArray answers As DialogResult()) As ModalCloser
+        Dim queue As New Queue(Of DialogResult)(answers)
+        Dim filled = False
+        Dim failure As Exception = Nothing
+        Dim handler As Action(Of Form) =
+            Sub(f)
+                If f.GetType().Name <> "Frm_TIFオプション" Then
+                    f.DialogResult = If(queue.Count > 0, queue.Dequeue(), DialogResult.OK)
+                ElseIf Not filled Then
+                    filled = True
+                    ' Run from the dialog's own loop, so that the message boxes it opens are answered on later ticks.
+                    f.BeginInvoke(New Action(Sub()
+                                                 Dim d As Object = f
+                                                 Try
+                                                     setup(d)
+                                                     If clickOk Then d.OkCmd.PerformClick()
+                                                 Catch ex As Exception
+                                                     failure = ex
+                                                 End Try
+                                                 If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                             End Sub))
+                End If
+            End Sub
+        Dim closer As New ModalCloser(Enumerable.Repeat(CObj(handler), 10000).ToArray())
         main.m19.PerformClick()
+        If failure IsNot Nothing Then closer.Dispose() : Throw New Exception("in the dialog", failure)
         Return closer
+    End Function
+
+    ''' <summary>Sets [Option] keys ("Key=Value") in the shipped SetDefault.ini (Shift-JIS).</summary>
+    Private Sub SetIni(ByVal ParamArray keyValues As String())
+        Dim lines = Encoding.GetEncoding(932).GetString(iniBefore).Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries).ToList()
+        For Each kv In keyValues
+            Dim key = kv.Substring(0, kv.IndexOf("="c) + 1)
+            lines(lines.FindIndex(Function(l) l.StartsWith(key))) = kv
+        Next
+        File.WriteAllBytes(iniPath, Encoding.GetEncoding(932).GetBytes(String.Join(vbCrLf, lines) & vbCrLf))
+    End Sub
+
+    Private Function IniValue(ByVal key As String) As String
+        Dim line = File.ReadAllLines(iniPath, Encoding.GetEncoding(932)).First(Function(l) l.StartsWith(key & "="))
+        Return line.Substring(key.Length + 1)
     End Function
 
     Private Function Record(ByVal name As String) As DocSection
@@ -91,7 +136,49 @@ Public Class DorvaTraTests
         Return main.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text).ToArray()
     End Function
 
+    '---- start
+    <Fact>
+    Public Sub StartIsRefusedByTheLicenceCheckOnLoadAndOnTheMenu()
+        Assert.Equal(2, app.LoadAddIn(addinPath))
+        Assert.Empty(app.Menus)
+        Using closer As New ModalCloser()
+            Call New SwAddin().PririmexRH()
+            Assert.Contains("ライセンスの取得ができないため実行できません。", closer.AllText)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnsupportedHostVersionIsRefusedWithItsMessage()
+        Environment.SetEnvironmentVariable(SldWorksApp.RevisionSetting, "29.0.0")
+        ClearLicenceKey()
+        Using closer As New ModalCloser()
+            Assert.Equal(2, app.LoadAddIn(addinPath))
+            Assert.Contains("未対応バージョンのため、組込を中止します。", closer.AllText)
+        End Using
+    End Sub
+
     '---- jobs
+    <Fact>
+    Public Sub SettingsAreReadFromTheIniWhenTheDialogOpensAndWrittenOnOk()
+        SetIni("Format=3", "Image3=RGB フルカラー", "Press3=Packbits", "Option3=2", "SheetSize3=A4-縦", "Scale3=50", "LineType1=AutoCAD 標準線種")
+        Start()
+        Dim seen As String = Nothing
+        Using closer = Convert(Sub(d)
+                                   seen = String.Join("|", d.Op_3.Checked, d.F_TIFF.Visible, d.F_PDF.Visible, d.Combo1.Text, d.Combo2.Text, d.Option2.Checked, d.Combo4.Text, d.Text1.Text, d.cmb_LineType.Text)
+                                   d.Op_4.Checked = True
+                                   d.PDFCheck2.Checked = True
+                                   d.PMSHeet_2.Checked = True
+                               End Sub)
+        End Using
+        Assert.Equal("True|True|False|RGB フルカラー|Packbits|True|A4-縦|50|AutoCAD 標準線種", seen)
+        ' OK writes the chosen format's keys; the others stay as they were.
+        Assert.Equal("4", IniValue("Format"))
+        Assert.Equal("1", IniValue("PDFOpt2"))
+        Assert.Equal("2", IniValue("Msheet2"))
+        Assert.Equal("RGB フルカラー", IniValue("Image3"))
+        Assert.True(app.GetUserPreferenceToggle(324))
+    End Sub
+
     <Fact>
     Public Sub DxfJobWritesOneFilePerDrawingWithTheVersionAndSheetOptions()
         Start()
@@ -108,5 +195,209 @@ Public Class DorvaTraTests
         Assert.EndsWith("　変換開始", log(0))
         Assert.Equal({"A100.dxf　;OK", "B200.dxf　;OK"}, log.Skip(1).Take(2).ToArray())
         Assert.EndsWith("　変換終了", log(3))
+    End Sub
+
+    <Fact>
+    Public Sub DxfJobDeletesVisibleLayersWhenTheMapKeepsOnlyMappedOnes()
+        Dim map = Path.Combine(dir, "layers.map")
+        File.WriteAllText(map, "")
+        Start()
+        Using closer = Convert(Sub(d)
+                                   d.Op_2.Checked = True
+                                   d.Ch_User.Checked = True
+                                   d.T_Map.Text = map
+                                   d.Ch_Export.Checked = False
+                                   d.Ch_NotLayer.Checked = False
+                               End Sub)
+            Assert.Contains("変換正常終了", closer.AllText)
+        End Using
+        Dim rec = DocFile.Load(Path.Combine(outDir, "A100.dwg"))
+        Assert.Equal("DWG", rec.Find("Export").GetValue("Kind"))
+        Assert.Null(rec.Find("Layer", "寸法"))
+        Assert.NotNull(rec.Find("Layer", "隠れ線"))
+        Assert.Equal(map, app.GetUserPreferenceStringListValue(0))
+        Assert.True(app.GetUserPreferenceToggle(8))
+        ' Set for the run, cleared after it.
+        Assert.False(app.GetUserPreferenceToggle(305))
+        ' The drawing file itself keeps its layers (the deletion is not saved).
+        Assert.Contains("[Layer 寸法]", File.ReadAllText(Path.Combine(dir, "A100.slddrw")))
+    End Sub
+
+    <Fact>
+    Public Sub TiffJobWritesOneFilePerSheetWithThePaperSizeOfEachSheet()
+        Start()
+        Using closer = Convert(Sub(d) d.Op_3.Checked = True)
+            Assert.Contains("変換正常終了", closer.AllText)
+        End Using
+        Assert.Equal({"00_A100.tif", "01_A100.tif", "B200.tif"}, Directory.GetFiles(outDir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n, StringComparer.Ordinal).ToArray())
+        Assert.Equal("Sheet1", Record("00_A100.tif").GetValue("ActiveSheet"))
+        Assert.Equal("Sheet2", Record("01_A100.tif").GetValue("ActiveSheet"))
+        Assert.Equal("TIF", Record("B200.tif").GetValue("Kind"))
+        ' The user-size sheet of A100 gave its height and width; B200's A4 sheet came last.
+        Assert.Equal(0.4, app.GetUserPreferenceDoubleValue(8))
+        Assert.Equal(0.5, app.GetUserPreferenceDoubleValue(9))
+        Assert.Equal(6, app.GetUserPreferenceIntegerValue(10))
+        Assert.Equal(300, app.GetUserPreferenceIntegerValue(9))
+        Assert.Equal(0, app.GetUserPreferenceIntegerValue(583))
+        Assert.True(app.GetUserPreferenceToggle(28))
+        Assert.Equal({"00_A100.tif　;OK", "01_A100.tif　;OK", "B200.tif　;OK"}, LogLines().Skip(1).Take(3).ToArray())
+    End Sub
+
+    <Theory>
+    <InlineData("PMSHeet_0", "A100.pdf=Sheet1", "B200.pdf=Sheet1")>
+    <InlineData("PMSHeet_1", "A100.pdf=Sheet1,Sheet2", "B200.pdf=Sheet1")>
+    <InlineData("PMSHeet_2", "00_A100.pdf=Sheet1", "01_A100.pdf=Sheet2", "B200.pdf=Sheet1")>
+    Public Sub PdfJobExportsTheActiveSheetAllSheetsOrOneFilePerSheet(sheetButton As String, ParamArray expected As String())
+        Start()
+        Using closer = Convert(Sub(d)
+                                   d.Op_4.Checked = True
+                                   CallByName(d, sheetButton, CallType.Get).Checked = True
+                               End Sub)
+            Assert.Contains("変換正常終了", closer.AllText)
+        End Using
+        Dim found = Directory.GetFiles(outDir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n, StringComparer.Ordinal).Select(Function(n) n & "=" & Record(n).GetValue("Sheets"))
+        Assert.Equal(expected, found.ToArray())
+        Assert.Equal(300, app.GetUserPreferenceIntegerValue(534))
+    End Sub
+
+    <Theory>
+    <InlineData("EMSheet_1", 2, "A100.edrw", "B200.edrw")>
+    <InlineData("EMSheet_2", 1, "00_A100.edrw", "01_A100.edrw", "B200.edrw")>
+    Public Sub EDrawingsJobSavesThroughTheHostWithItsSheetOption(sheetButton As String, pref237 As Integer, ParamArray expected As String())
+        Start()
+        Using closer = Convert(Sub(d)
+                                   d.Op_0.Checked = True
+                                   d.eDrawCk1.Checked = True
+                                   CallByName(d, sheetButton, CallType.Get).Checked = True
+                               End Sub)
+            Assert.Contains("変換正常終了", closer.AllText)
+        End Using
+        Assert.Equal(expected, Directory.GetFiles(outDir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n, StringComparer.Ordinal).ToArray())
+        Assert.Equal("EDRW", Record(expected(0)).GetValue("Kind"))
+        Assert.Equal(pref237, app.GetUserPreferenceIntegerValue(237))
+        Assert.True(app.GetUserPreferenceToggle(212))
+        Assert.Equal("5", IniValue("Format"))
+    End Sub
+
+    <Fact>
+    Public Sub LogIsOpenedThroughTheShellWhenAsked()
+        Start()
+        Using closer = Convert(Sub(d) d.Op_1.Checked = True, DialogResult.Yes)
+            Assert.Contains("変換ログを表示しますか？", closer.AllText)
+        End Using
+        Dim expected = logPath.Replace("/", "\")
+        Assert.Equal("ShellExecute" & vbTab & "open" & vbTab & expected & vbTab, File.ReadAllLines(shellLog).Single().Replace("/", "\"))
+    End Sub
+
+    '---- rules and error paths
+    <Fact>
+    Public Sub ConvertIsOfferedOnlyWithDrawingsInTheList()
+        Start({})
+        Assert.False(main.m19.Enabled)
+        main.AddFile(Drawing("A100.slddrw", "Sheet1:8"))
+        Assert.True(main.m19.Enabled)
+        main.ListView1.Items(0).Selected = True
+        main.m22.PerformClick()
+        Assert.Equal(0, main.ListView1.Items.Count)
+        Assert.False(main.m19.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub MissingDrawingIsLoggedAndMarkedNg()
+        Start()
+        File.Delete(Path.Combine(dir, "B200.slddrw"))
+        Using closer = Convert(Sub(d) d.Op_4.Checked = True)
+            Assert.Contains("変換に失敗したファイルがあります", closer.AllText)
+        End Using
+        Assert.Equal({"OK", "NG"}, Results())
+        Assert.Contains("! B200.slddrw　;その図面は移動または削除されています", LogLines())
+    End Sub
+
+    <Fact>
+    Public Sub UnreadableDrawingIsLoggedWithTheVersionMessage()
+        Start()
+        File.WriteAllText(Path.Combine(dir, "B200.slddrw"), "")
+        Using closer = Convert(Sub(d) d.Op_4.Checked = True)
+        End Using
+        Assert.Equal({"OK", "NG"}, Results())
+        Assert.Contains("!B200.slddrw　;変換元のファイルが開けません。ファイルのバージョンを確認して下さい", LogLines())
+    End Sub
+
+    <Fact>
+    Public Sub RowWithoutFolderIsLoggedOnceAsNotFromPdm()
+        Start()
+        main.ListView1.Items.Add("C300").SubItems.AddRange({"", ""})
+        Using closer = Convert(Sub(d) d.Op_1.Checked = True)
+            Assert.Contains("変換に失敗したファイルがあります", closer.AllText)
+        End Using
+        Assert.Equal({"OK", "OK", "NG"}, Results())
+        Assert.Contains("! C300.slddrw　;WorkgroupPDMから取得できません。", LogLines())
+    End Sub
+
+    <Theory>
+    <InlineData(DialogResult.Cancel, False)>
+    <InlineData(DialogResult.OK, True)>
+    Public Sub ExistingOutputIsOverwrittenOnlyWhenConfirmed(answer As DialogResult, converted As Boolean)
+        Start()
+        Directory.CreateDirectory(outDir)
+        File.WriteAllText(Path.Combine(outDir, "B200.pdf"), "old")
+        Using closer = Convert(Sub(d) d.Op_4.Checked = True, answer)
+            Assert.Contains("変換先に同名ファイルが存在します。全て上書きしますか？", closer.AllText)
+            Assert.Equal(Not converted, closer.AllText.Contains("変換を中止しました。"))
+        End Using
+        Assert.Equal(converted, File.Exists(Path.Combine(outDir, "A100.pdf")))
+        Assert.Equal(converted, File.ReadAllText(Path.Combine(outDir, "B200.pdf")) <> "old")
+    End Sub
+
+    <Fact>
+    Public Sub DocumentOpenInTheHostStopsTheRun()
+        Start()
+        app.Open(Path.Combine(dir, "A100.slddrw"))
+        Using closer = Convert(Sub(d) d.Op_4.Checked = True)
+            Assert.Contains("SOLIDWORKSで開いているファイルを全て閉じてから実行してください。", closer.AllText)
+        End Using
+        Assert.False(Directory.Exists(outDir))
+    End Sub
+
+    <Fact>
+    Public Sub SaveBesideSourceWritesIntoEachDrawingsFolderAndRefusesRowsWithoutFolder()
+        Start()
+        main.SaveCheck.Checked = True
+        Using closer = Convert(Sub(d) d.Op_1.Checked = True)
+        End Using
+        Assert.True(File.Exists(Path.Combine(dir, "A100.dxf")))
+        Assert.True(File.Exists(Path.Combine(dir, "B200.dxf")))
+        main.ListView1.Items.Add("C300").SubItems.AddRange({"", ""})
+        Using closer = Convert(Sub(d) d.Op_1.Checked = True)
+            Assert.Contains("PDMWorksのファイルが選択されています。", closer.AllText)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Group4FaxTakesOnlyBlackAndWhite()
+        Start()
+        Dim colour As String = Nothing
+        Using closer = Dialog(Sub(d)
+                                  d.Op_3.Checked = True
+                                  d.Combo2.Text = "Group 4 Fax"
+                                  d.Combo1.SelectedIndex = 1
+                                  colour = d.Combo1.Text
+                              End Sub, False)
+            Assert.Contains("Group 4 Fax 圧縮スキームは、白黒イメージへのみ適用できます。", closer.AllText)
+        End Using
+        Assert.Equal("白黒 (ハイレベル)", colour)
+    End Sub
+
+    <Fact>
+    Public Sub DxfMapIsDemandedWhenTheLayerMapIsOn()
+        Start()
+        Using closer = Convert(Sub(d)
+                                   d.Op_1.Checked = True
+                                   d.Ch_User.Checked = True
+                                   d.T_Map.Text = ""
+                               End Sub)
+            Assert.Contains("マップファイルを指定してください", closer.AllText)
+        End Using
+        Assert.False(Directory.Exists(outDir))
     End Sub
 End Class
