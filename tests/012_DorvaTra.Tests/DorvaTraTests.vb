@@ -289,6 +289,22 @@ Public Class DorvaTraTests
         Assert.Equal("ShellExecute" & vbTab & "open" & vbTab & expected & vbTab, File.ReadAllLines(shellLog).Single().Replace("/", "\"))
     End Sub
 
+    <Fact>
+    Public Sub AddingAFolderListsItsDrawingsAndThoseOfItsSubfolders()
+        Start({})
+        Drawing("A100.slddrw", "Sheet1:8")
+        File.WriteAllText(Path.Combine(dir, "note.txt"), "")
+        Directory.CreateDirectory(Path.Combine(dir, "sub"))
+        Drawing(Path.Combine("sub", "C300.SLDDRW"), "Sheet1:8")
+        Dim fso As Object = CreateObject("Scripting.FileSystemObject")
+        main.AddFolder(fso.GetFolder(dir), False)
+        Assert.Equal({"A100.slddrw"}, main.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+        main.AddFolder(fso.GetFolder(dir), True)
+        Assert.Equal({"A100.slddrw", "A100.slddrw", "C300.SLDDRW"}, main.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+        Assert.Equal(Path.Combine(dir, "sub").Replace("/", "\"), main.ListView1.Items(2).SubItems(1).Text)
+        Assert.EndsWith("KB", main.ListView1.Items(2).SubItems(2).Text)
+    End Sub
+
     '---- rules and error paths
     <Fact>
     Public Sub ConvertIsOfferedOnlyWithDrawingsInTheList()
