@@ -85,14 +85,23 @@ Namespace SolidWorks.Interop.sldworks
             End Get
         End Property
 
+        ''' <summary>Why the last LoadAddIn failed (-1), for the host window.</summary>
+        Public LastAddInError As String = ""
+
         Public Function LoadAddIn(ByVal FileName As String) As Integer Implements SldWorks.LoadAddIn
             Dim full = Path.GetFullPath(LocalPath(FileName))
             If AddIns.ContainsKey(full) Then Return 1
             If Not File.Exists(full) Then Return -1
-            Dim asm = Assembly.LoadFrom(full)
-            Dim t = asm.GetTypes().FirstOrDefault(Function(x) x.IsClass AndAlso Not x.IsAbstract AndAlso GetType(SolidWorks.Interop.swpublished.SwAddin).IsAssignableFrom(x))
-            If t Is Nothing Then Return -1
-            Dim addin = CType(Activator.CreateInstance(t), SolidWorks.Interop.swpublished.SwAddin)
+            Dim addin As SolidWorks.Interop.swpublished.SwAddin
+            Try
+                Dim t = Assembly.LoadFrom(full).GetTypes().FirstOrDefault(Function(x) x.IsClass AndAlso Not x.IsAbstract AndAlso GetType(SolidWorks.Interop.swpublished.SwAddin).IsAssignableFrom(x))
+                If t Is Nothing Then Return -1
+                addin = CType(Activator.CreateInstance(t), SolidWorks.Interop.swpublished.SwAddin)
+            Catch ex As Exception
+                ' A DLL that can't be loaded is reported, as the real host does, not thrown at the caller.
+                LastAddInError = ex.GetBaseException().Message
+                Return -1
+            End Try
             Dim cookie = nextCookie
             nextCookie += 1
             If Not addin.ConnectToSW(Me, cookie) Then

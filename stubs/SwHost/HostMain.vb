@@ -85,7 +85,7 @@ Public Class HostWindow
             r = -1
             Log(Path.GetFileName(dll) & ": " & ex.GetBaseException().Message)
         End Try
-        Log(Path.GetFileName(dll) & ": " & If(r = 0, "loaded", If(r = 2, "not loaded (the add-in refused to connect)", If(r = 1, "already loaded", "failed"))))
+        Log(Path.GetFileName(dll) & ": " & If(r = 0, "loaded", If(r = 2, "not loaded (the add-in refused to connect)", If(r = 1, "already loaded", "failed: " & app.LastAddInError))))
     End Sub
 
     Public Sub Choose(ByVal item As String)
