@@ -11,6 +11,7 @@
 '                  Value, TolType, TolMin, TolMax and the texts are kept per configuration: "<key>@<configuration>="
 '                  holds that configuration's own value, the plain key the value of the others.
 '   [DocPreferences]  further keys: Toggle<id>=1|0, Integer<id>=<n> (default 0).
+'   [Feature <name>]  further key: Sketch=<the sketch it absorbs, whose dimensions it shows too>.
 ' FullName of a dimension: "<name>@<feature>@<document name without extension>"; SelectByID2 takes it or the
 ' section's name. A dimension selected again with Append is deselected (SelectByID2 then returns False).
 Imports System.Globalization
@@ -115,7 +116,8 @@ Namespace SolidWorks.Interop.sldworks
         End Function
 
         Public Function GetNextDisplayDimension(ByVal DispDim As Object) As Object Implements Feature.GetNextDisplayDimension
-            Dim dims = Doc.Data.FindAll("Dimension").Where(Function(s) String.Equals(s.Name.Substring(s.Name.IndexOf("@"c) + 1), Name, StringComparison.OrdinalIgnoreCase)).ToList()
+            Dim absorbed = If(Section Is Nothing, "", Section.GetValue("Sketch"))
+            Dim dims = Doc.Data.FindAll("Dimension").Where(Function(s) {Name, absorbed}.Contains(s.Name.Substring(s.Name.IndexOf("@"c) + 1), StringComparer.OrdinalIgnoreCase)).ToList()
             Dim i = If(DispDim Is Nothing, 0, dims.IndexOf(CType(DispDim, SwDimension).Section) + 1)
             Return If(i < dims.Count, New SwDimension(Doc, dims(i)), Nothing)
         End Function
