@@ -30,6 +30,17 @@ Public Module ErrMsg
                 Buff = "その図面は移動または削除されています"
             Case 8
                 Buff = "変換元のファイルが開けません。ファイルのバージョンを確認して下さい"
+            ' 9 to 13 are 013_VeldeTra's printing reasons (this module serves both parts).
+            Case 9
+                Buff = "図面ファイルが開けません。ファイルのバージョンを確認して下さい"
+            Case 10
+                Buff = "プリンタがインストールされていません"
+            Case 11
+                Buff = "シートサイズに対応する印刷設定がありません"
+            Case 12
+                Buff = "プリンタが設定されていません"
+            Case 13
+                Buff = "用紙サイズが設定されていません"
             Case 20
                 Buff = "WorkgroupPDMから取得できません。"
         End Select

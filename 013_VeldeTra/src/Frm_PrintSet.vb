@@ -259,6 +259,8 @@ Partial Friend Class Frm_PrintSet
 				Else
 					OFileName = OFileName & ".slddrw"
 				End If 
+				' The row is not printed: it is NG, not the previous row's result.
+				huka = 0
 			Else
 				If VB.Right(FilePath, 1) = "\" Then 
 					FullName = FilePath & OFileName
@@ -537,8 +539,9 @@ DSPErr:
 		Dim OSVerInfo As System.Management.ManagementClass
 		Dim OSVerInfoColl As System.Management.ManagementObjectCollection
 		Dim OSVerInfoObj As System.Management.ManagementObject
-		Dim M_OSCaption As String
+		Dim M_OSCaption As String = ""
 		
+		Try
 		OSVerInfo = New System.Management.ManagementClass("Win32_OperatingSystem")
 		OSVerInfoColl = OSVerInfo.GetInstances()
 		M_OSCaption = ""
@@ -547,6 +550,9 @@ DSPErr:
 		For Each OSVerInfoObj In OSVerInfoColl
 			M_OSCaption = OSVerInfoObj.Item("Caption")
 		Next 
+		Catch ex As NotImplementedException
+			' WMI is not implemented under Mono: no caption, so the dialog keeps its size.
+		End Try
 		' IndexOf must be above 0, so "10 " has to follow the first character. For example,
 		' "Microsoft Windows 10 Pro" matches at 18.
 		If M_OSCaption.IndexOf("10 ") > 0 Then
@@ -675,7 +681,9 @@ DSPErr:
 		swModDocExt = swDoc.Extension
 		swModDocExt.UsePageSetup = 2
 		
-		intSheetNames = swDoc.GetSheetNames 	 'シート名を読み込み
+		' The sheet members are the drawing document's: the same object, as a DrawingDoc.
+		swDraw = swDoc
+		intSheetNames = swDraw.GetSheetNames 	 'シート名を読み込み
 		If OptSheet1.Checked = True Then '全てシート印刷
 			' UBound is the last 0-based index, so the loop covers every sheet. In active-sheet
 			' mode the count 0 gives a single pass.
@@ -690,17 +698,17 @@ DSPErr:
 		For Roop = 0 To intSheetCount 
 			
 			If OptSheet1.Checked = True Then
-				bRet = swDoc.ActivateSheet(intSheetNames(Roop)) 	'③アクティブシートを変更
-				objSheet = swDoc.GetCurrentSheet
+				bRet = swDraw.ActivateSheet(intSheetNames(Roop)) 	'③アクティブシートを変更
+				objSheet = swDraw.GetCurrentSheet
 				objPage = objSheet.GetProperties
 				MCaption = intSheetNames(Roop)
 				PRev = Roop
 			Else
-				objSheet = swDoc.GetCurrentSheet
+				objSheet = swDraw.GetCurrentSheet
 				objPage = objSheet.GetProperties
 				MCaption = objSheet.GetName
 				
-				objSheet = swDoc.GetCurrentSheet
+				objSheet = swDraw.GetCurrentSheet
 				objPage = objSheet.GetProperties
 				MCaption = objSheet.GetName
 				' In active-sheet mode the sheet's position comes from matching its name against
@@ -787,7 +795,10 @@ DSPErr:
 			End If 
 			
 			
+			' Under Mono, naming a printer that is not installed throws: the IsValid check below reports it.
+			On Error Resume Next
 			PrintDocument1.PrinterSettings.PrinterName = DevCombo(w).Text
+			On Error GoTo DMain
 			
 			' IsValid is False when the saved name matches no installed printer.
 			If PrintDocument1.PrinterSettings.IsValid = False Then

@@ -107,7 +107,8 @@ Partial Class Frm_初期画面
         OpenFileDialog1.Multiselect = False
 
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            getFile = OpenFileDialog1.FileName
+            ' Under Mono the dialog gives "/" paths; the host's "\" form is kept, as the names are split on it.
+            getFile = Replace(OpenFileDialog1.FileName, "/", "\")
             Dim dfile As String = getFile
             ' Strips the folder and the last four characters. For example, C:\sets\A.lst gives A.
             Dim k As Integer = InStrRev(dfile, "\")
@@ -209,7 +210,7 @@ Partial Class Frm_初期画面
             If SaveFileDialog1.FileName = "" Then
                 Exit Sub
             End If
-            fName = SaveFileDialog1.FileName
+            fName = Replace(SaveFileDialog1.FileName, "/", "\") ' Mono gives "/" paths: split on the host's "\"
             ' Example: D:\lists\plan.lst gives the folder D:\lists and the label plan. The folder
             ' goes to ListPath so the next open or save starts there.
             pos = InStrRev(fName, "\")
@@ -354,7 +355,7 @@ Partial Class Frm_初期画面
             End If
             fpath = ""
             For i = 0 To UBound(OpenFileDialog1.FileNames)
-                ffull = OpenFileDialog1.FileNames(i)
+                ffull = Replace(OpenFileDialog1.FileNames(i), "/", "\") ' Mono gives "/" paths: the list keeps the host's "\"
                 If NameIsForDrawingFile(System.IO.Path.GetFileName(ffull)) = False Then
                     GoTo NextLoop
                 End If
@@ -802,7 +803,7 @@ NextLoop:
 
 
         For i = 0 To filePath.Length - 1
-            inputfilename = filePath(i)
+            inputfilename = Replace(filePath(i), "/", "\") ' Mono gives "/" paths: the list keeps the host's "\"
 
 
             ' A dropped folder has no .slddrw extension, so it is skipped here instead of being

@@ -10,10 +10,10 @@ Module GetIniInfo
 
     Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" _
         (ByVal hWnd As Integer, _
-         ByVal lpOperation As String, _
-         ByVal lpFile As String, _
-         ByVal lpParameters As String, _
-         ByVal lpDirectory As String, _
+         <MarshalAs(UnmanagedType.LPStr)> ByVal lpOperation As String, _
+         <MarshalAs(UnmanagedType.LPStr)> ByVal lpFile As String, _
+         <MarshalAs(UnmanagedType.LPStr)> ByVal lpParameters As String, _
+         <MarshalAs(UnmanagedType.LPStr)> ByVal lpDirectory As String, _
          ByVal nShowCmd As Integer) As Integer
 
 
@@ -21,18 +21,18 @@ Module GetIniInfo
     '' INIファイル取得API 
     ''----------------------------------
     Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" _
-            (ByVal lpApplicationName As String, _
-            ByVal lpKeyName As String, _
-            ByVal lpDefault As String, _
+            (<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, _
+            <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, _
+            <MarshalAs(UnmanagedType.LPStr)> ByVal lpDefault As String, _
             ByVal lpReturnedString As String, _
             ByVal nSize As Int32, _
-            ByVal lpFileName As String) As Int32
+            <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As Int32
 
     Public Declare Function WritePrivateProfileString Lib "kernel32.dll" Alias "WritePrivateProfileStringA" _
-              (ByVal lpAppName As String, _
-               ByVal lpKeyName As String, _
-               ByVal lpString As String, _
-               ByVal lpFileName As String) _
+              (<MarshalAs(UnmanagedType.LPStr)> ByVal lpAppName As String, _
+               <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, _
+               <MarshalAs(UnmanagedType.LPStr)> ByVal lpString As String, _
+               <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) _
            As Int32
 
     ''//----------------------------------

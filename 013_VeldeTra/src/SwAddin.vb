@@ -201,6 +201,10 @@ Partial Public Class SwAddin
 
     End Sub
 
+    Public Sub AttachSWEvents()
+
+    End Sub
+
     Public Function AttachModelDocEventHandler(ByVal modDoc As ModelDoc2) As Boolean
 
     End Function

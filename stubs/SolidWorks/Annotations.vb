@@ -97,14 +97,14 @@ Namespace SolidWorks.Interop.sldworks
         End Property
     End Class
 
-    Public Class SwPageSetup
+    Partial Public Class SwPageSetup
         Private ReadOnly sec As DocSection
 
         Public Sub New(ByVal sec As DocSection)
             Me.sec = sec
         End Sub
 
-        Public Property PrinterPaperSize() As Integer
+        Public Property PrinterPaperSize() As Integer Implements PageSetup.PrinterPaperSize
             Get
                 Return CInt(Val(sec.GetValue("PrinterPaperSize", "9")))
             End Get

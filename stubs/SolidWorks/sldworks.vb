@@ -112,6 +112,7 @@ Namespace SolidWorks.Interop.sldworks
         Sub Rebuild(ByVal Options As Integer)
         Function GetUserPreferenceToggle(ByVal UserPreferenceValue As Integer) As Boolean
         Sub SetUserPreferenceToggle(ByVal UserPreferenceValue As Integer, ByVal OnFlag As Boolean)
+        ReadOnly Property IPageSetup() As PageSetup
     End Interface
 
     Public Interface DesignTable
@@ -206,6 +207,18 @@ Namespace SolidWorks.Interop.sldworks
         Function GetUserPreferenceDouble(ByVal UserPreferenceValue As Integer, ByVal UserPreferenceOption As Integer) As Double
         Function SetUserPreferenceDouble(ByVal UserPreferenceValue As Integer, ByVal UserPreferenceOption As Integer, ByVal Value As Double) As Boolean
         Function GetUserPreferenceInteger(ByVal UserPreferenceValue As Integer, ByVal UserPreferenceOption As Integer) As Integer
+        Property UsePageSetup() As Integer
+        Sub PrintOut2(ByVal PageArray As Object, ByVal Copies As Integer, ByVal Collate As Boolean, ByVal Printer As String, ByVal PrintFileName As String)
+    End Interface
+
+    Public Interface PageSetup
+        Property PrinterPaperSize() As Integer
+        Property PrinterPaperSource() As Integer
+        Property DrawingColor() As Integer
+        Property HighQuality() As Boolean
+        Property ScaleToFit() As Boolean
+        Property Scale2() As Double
+        Property Orientation() As Integer
     End Interface
 
     Public Interface SketchManager
