@@ -244,6 +244,26 @@ Public Class DorvaTraTests
     End Sub
 
     <Theory>
+    <InlineData("31.0.0", False)>
+    <InlineData("32.0.0", True)>
+    Public Sub TiffIntoOneFileIsRefusedOnlyUnder2023(rev As String, converted As Boolean)
+        Environment.SetEnvironmentVariable(SldWorksApp.RevisionSetting, rev)
+        Start()
+        Using closer = Convert(Sub(d)
+                                   d.Op_3.Checked = True
+                                   d.TMSheet_1.Checked = True
+                               End Sub)
+            Assert.Equal(Not converted, closer.AllText.Contains("SOLIDWORKS2023では「全てのシートを1つのファイルへ出力」以外を選択してください"))
+        End Using
+        Assert.Equal(converted, File.Exists(Path.Combine(outDir, "A100.tif")))
+        If converted Then
+            Assert.Equal("Sheet1,Sheet2", Record("A100.tif").GetValue("Sheets"))
+            ' Toggle 405 (one page a sheet) was on for the run and is given back its old value.
+            Assert.False(app.GetUserPreferenceToggle(405))
+        End If
+    End Sub
+
+    <Theory>
     <InlineData("PMSHeet_0", "A100.pdf=Sheet1", "B200.pdf=Sheet1")>
     <InlineData("PMSHeet_1", "A100.pdf=Sheet1,Sheet2", "B200.pdf=Sheet1")>
     <InlineData("PMSHeet_2", "00_A100.pdf=Sheet1", "01_A100.pdf=Sheet2", "B200.pdf=Sheet1")>
