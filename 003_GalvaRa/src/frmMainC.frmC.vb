@@ -263,6 +263,7 @@ ErrorHandler:
         ModelObj.UnLock()
         ' Reset for each run so the first overwrite conflict of this run asks the user again.
         boolAll = False
+        SW_Connection.I_UWSW = 0
         Nodechiledcheck2(tvConfig.Nodes(0))
 
         swApplication.Visible = True
@@ -385,7 +386,7 @@ ErrorHandler:
         Dim tmpNodeNameSkt As String
         Dim ChildNode0 As TreeNode
 		
-		Dim msgBoxRes As Short
+		Static msgBoxRes As Short
 
 		Dim VarNodeUP As Object
 		Dim varNodeUPconfig As Object
@@ -421,7 +422,7 @@ ErrorHandler:
                     '-----------------------------------------
                     If vfilename <> "" Then
                         ' After the first answer boolAll stays True, so no further prompt appears
-                        ' and msgBoxRes keeps that answer for the rest of this loop.
+                        ' and msgBoxRes (Static, so nested levels share it) keeps that answer for the rest of this run.
                         If boolAll = False Then
                             msgBoxRes = MsgBox("この出力先フォルダにはすでに同じコンフィギュレーション名(" & tmpNodeNameSkt & ")のファイルがあります。上書きしますか？" & vbCr & vbCr & "（以降『全てはい』『全ていいえ』になります）", _
                                                 MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, _
@@ -831,7 +832,7 @@ ErrorHandler:
                 fgConfigPropM.Rows(iii).Cells(2).Value = TypeTranslation(ii)
                 fgConfigPropM.Rows(iii).Cells(3).Value = favor
                 fgConfigPropM.Rows(iii).Cells(4).Value = ""
-                fgConfigPropM.Rows(i).Cells(4).Value = "" '2015.10.30mod
+                fgConfigPropM.Rows(iii).Cells(4).Value = "" '2015.10.30mod
                 fgConfigPropM.Rows(iii).HeaderCell.Value = Trim(Str(iii + 1))
                 iii = iii + 1
             Next
