@@ -325,6 +325,15 @@ Public Class DorvaTraTests
         Assert.EndsWith("KB", main.ListView1.Items(2).SubItems(2).Text)
     End Sub
 
+    <Fact>
+    Public Sub OpenInCadOpensTheSelectedDrawingInTheHost()
+        Start()
+        main.ListView1.Items(1).Selected = True
+        main.m23.PerformClick()
+        Assert.Equal("B200.slddrw", CType(app.ActiveDoc, ModelDoc2).GetTitle())
+        Assert.Single(app.Documents)
+    End Sub
+
     '---- rules and error paths
     <Fact>
     Public Sub ConvertIsOfferedOnlyWithDrawingsInTheList()
