@@ -201,7 +201,7 @@ Namespace SolidWorks.Interop.sldworks
             Warnings = 0
             Dim doc = FindDocument(FileName)
             If doc IsNot Nothing Then
-                Warnings = 128 ' already open
+                Warnings = swconst.swFileLoadWarning_e.swFileLoadWarning_AlreadyOpen
             Else
                 Dim local = LocalPath(FileName)
                 If Not File.Exists(local) Then

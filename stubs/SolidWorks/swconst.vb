@@ -89,7 +89,7 @@ Namespace SolidWorks.Interop.swconst
     End Enum
 
     Public Enum swFileLoadWarning_e
-        swFileLoadWarning_AlreadyOpen = 0
+        swFileLoadWarning_AlreadyOpen = 128
     End Enum
 
     Public Enum swLengthUnit_e
