@@ -5,12 +5,12 @@ Public g_SwVer As String
 Public m_strDir As String
 
 Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" _
-(ByVal lpAppName As String, _
-ByVal lpKeyName As String, _
-ByVal lpDefault As String, _
+(<MarshalAs(UnmanagedType.LPStr)> ByVal lpAppName As String, _
+<MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, _
+<MarshalAs(UnmanagedType.LPStr)> ByVal lpDefault As String, _
 ByVal lpReturnedString As String, _
 ByVal nSize As Integer, _
-ByVal inifilename As String) As Integer
+<MarshalAs(UnmanagedType.LPStr)> ByVal inifilename As String) As Integer
 
 
 Public Function Start(ByRef swAppObj As SolidWorks.Interop.sldworks.SldWorks, _
@@ -389,14 +389,16 @@ Sub setIniFile()
 
     Dim vDirName As Object, bolRtn As Boolean
 
-    With frmEditProp.DefInstance
+    ' Read through frmTempSave: building the template editor here would fill its lists before
+    ' m_strDir is known, and that stale editor would be the one used afterwards.
+    With frmTempSave.DefInstance
         bolRtn = .INILoad("テンプレートを保存しておくフォルダ", _
         My.Application.Info.DirectoryPath & "\PropEdit.ini", vDirName)
 
     End With
-    ' m_strDir takes element 1 of the array INILoad fills from PropEdit.ini in the executable's
-    ' folder.
-    m_strDir = vDirName(1)
+    ' m_strDir takes element 0 of the array INILoad fills from PropEdit.ini in the executable's
+    ' folder: key 1.
+    m_strDir = vDirName(0)
 
 End Sub
 

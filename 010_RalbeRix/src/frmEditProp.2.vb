@@ -383,7 +383,7 @@ TypeInput:
         End If
     End Sub
 
-    Private Sub txtProp_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtProp_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtProp.TextChanged
         If Trim(txtProp.Text) = "" Then
             cmdAdd_p.Enabled = False
         Else

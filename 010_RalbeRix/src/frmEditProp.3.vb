@@ -121,7 +121,7 @@ Partial Friend Class frmEditProp
     End Sub
 
 	
-	Private Sub txtProp_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+	Private Sub txtProp_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtProp.KeyDown
 		Dim KeyCode As Short = eventArgs.KeyCode
 		' The modifier bits are moved down to the low bits. For Shift+A, KeyData is &H10041, and
 		' &H10041 \ &H10000 = 1.
@@ -292,7 +292,7 @@ Partial Friend Class frmEditProp
 		Call Delete("defaultvalue")
 	End Sub
 	
-	Private Sub txtDefaultValue_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub txtDefaultValue_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtDefaultValue.TextChanged
 		' A blank or whitespace-only value cannot be added. cmdAdd_d_Click checks the same
 		' condition.
 		If Trim(txtDefaultValue.Text) = "" Then
@@ -341,7 +341,7 @@ err_:
 err_: 
 	End Sub
 	
-	Private Sub txtDefaultValue_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+	Private Sub txtDefaultValue_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtDefaultValue.KeyDown
 		Dim KeyCode As Short = eventArgs.KeyCode
 		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		If KeyCode = System.Windows.Forms.Keys.Enter Then

@@ -110,6 +110,8 @@ Partial Friend Class frmEditProp
 
             'セクションの検索
             ret = INILoad(wkTempName, SWConnection.m_strDir & "\property.ini", wkItem)
+            'テンプレートを削除しておく (before propDelete, so that this template no longer counts)
+            Call INIDel(wkTempName, SWConnection.m_strDir & "\property.ini")
             If ret = True Then
                 For i = 0 To UBound(wkItem) - 1
                     ' Each of the template's properties goes to propDelete, which drops its
@@ -117,9 +119,6 @@ Partial Friend Class frmEditProp
                     ret = propDelete(wkItem(i))
                 Next
             End If
-
-            'テンプレートを削除しておく
-            Call INIDel(wkTempName, SWConnection.m_strDir & "\property.ini")
 
 
         ElseIf strDeleteType = "property" Then
@@ -156,11 +155,14 @@ Partial Friend Class frmEditProp
                 Exit Function
             End If
 
+            ' The chosen row of either list names the property; a template row shows its default
+            ' after the marker, which is not part of the name.
+            l = InStr(wkTemplate, "＊初期値＊")
+            If l > 0 Then wkTemplate = VB.Left(wkTemplate, l - 1)
             ' The default-value section named after the property is removed first, independent of
             ' the template loop below.
             Call INIDel(wkTemplate, SWConnection.m_strDir & "\defaultvalue.ini")
             '各セクションのproperty.iniから一緒に削除する
-            wkTemplate = lstSelect_P.FocusedItem.Text
             For i = 0 To cmbTemp.Items.Count - 1
                 Result = False
                 wkStr = cmbTemp.Items.Item(i)
@@ -358,7 +360,8 @@ Partial Friend Class frmEditProp
 
     ''' <summary>
     ''' Removes the property's section from defaultvalue.ini unless some template in cmbTemp still
-    ''' lists it, matching whole entries from index 1. Always returns True.
+    ''' lists it. Entries ("name,type＊初期値＊default") are matched, and the section named, by the
+    ''' name alone. Always returns True.
     ''' </summary>
     Private Function propDelete(ByRef strProperty As String) As Boolean
         Dim wkItem As Object = Nothing
@@ -368,15 +371,15 @@ Partial Friend Class frmEditProp
         Dim i As Short
         Dim j As Short
         wkFlag = False
-
+        strProperty = Split(Split(strProperty, "＊初期値＊")(0), ",")(0)
 
         For i = 0 To cmbTemp.Items.Count - 1
             'セクションの検索
             Ret = INILoad(cmbTemp.Items.Item(i).ToString, SWConnection.m_strDir & "\property.ini", wkItem)
             If Ret = True Then
-                For j = 1 To UBound(wkItem)
+                For j = 0 To UBound(wkItem) - 1
                     'プロパティと項目とを比べる
-                    If strProperty = wkItem(j) Then
+                    If strProperty = Split(Split(wkItem(j), "＊初期値＊")(0), ",")(0) Then
                         wkFlag = True
                         Exit For
                     End If

@@ -22,12 +22,6 @@ Partial Friend Class frmEditProp
     End Property
 #End Region
 
-    ''' <summary>
-    ''' The A alias passes strings in the system ANSI code page, so the Japanese section names and
-    ''' the marker must be representable in it.
-    ''' </summary>
-    Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-
     Private Sub DefaultDisp()
         Dim FileFlg As Boolean '旧propertyをチェック
         Dim mVarFileName As Object

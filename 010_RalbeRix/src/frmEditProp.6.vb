@@ -25,7 +25,7 @@ Partial Friend Class frmEditProp
 			lstDefault.FocusedItem.Text = strLstTmp
 			
 			lstDefault.Items.Item(lstDefault.FocusedItem.Index - 1).Focused = True
-			INIDel((cmbProp.Text), SWConnection.m_strDir & "\property.ini")
+			INIDel((cmbProp.Text), SWConnection.m_strDir & "\defaultvalue.ini")
 			If lstDefault.Items.Count <> 0 Then
 				INISave(lstDefault, (cmbProp.Text), SWConnection.m_strDir & "\defaultvalue.ini")
 			End If
@@ -74,7 +74,7 @@ PROC_EXIT:
 			lstDefault.FocusedItem.Text = strLstTmp
 			
 			lstDefault.Items.Item(lstDefault.FocusedItem.Index + 1).Focused = True
-			INIDel((cmbProp.Text), SWConnection.m_strDir & "\property.ini")
+			INIDel((cmbProp.Text), SWConnection.m_strDir & "\defaultvalue.ini")
 			If lstDefault.Items.Count <> 0 Then
 				INISave(lstDefault, (cmbProp.Text), SWConnection.m_strDir & "\defaultvalue.ini")
 			End If

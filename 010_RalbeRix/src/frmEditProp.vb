@@ -78,14 +78,14 @@ Partial Friend Class frmEditProp
     ''' A key of Nothing deletes the whole section, and a value of Nothing deletes just that key.
     ''' Returns zero on failure.
     ''' </summary>
-    Private Declare Function WritePrivateProfileString Lib "KERNEL32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+    Private Declare Function WritePrivateProfileString Lib "KERNEL32" Alias "WritePrivateProfileStringA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpString As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As Integer
     ''' <summary>
     ''' With bFailIfExists nonzero the copy fails when the target already exists; with zero the
     ''' target is overwritten. Returns zero on failure.
     ''' </summary>
-    Private Declare Function CopyFile Lib "KERNEL32" Alias "CopyFileA" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal bFailIfExists As Integer) As Integer
+    Private Declare Function CopyFile Lib "KERNEL32" Alias "CopyFileA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpExistingFileName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpNewFileName As String, ByVal bFailIfExists As Integer) As Integer
     ''' <summary>
     ''' Returns zero on failure, for example when the file is missing or locked.
     ''' </summary>
-    Private Declare Function DeleteFile Lib "KERNEL32" Alias "DeleteFileA" (ByVal lpFileName As String) As Integer
+    Private Declare Function DeleteFile Lib "KERNEL32" Alias "DeleteFileA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As Integer
 End Class

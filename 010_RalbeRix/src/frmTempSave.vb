@@ -8,7 +8,7 @@ Public Class frmTempSave
 	
 	'プロパティファイルをセクション単位で読込む関数
 	Private Declare Function GetPrivateProfileSection Lib "KERNEL32" Alias "GetPrivateProfileSectionA" (ByVal lpAppName As String, ByRef lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
-	Private Declare Function WritePrivateProfileString Lib "KERNEL32"  Alias "WritePrivateProfileStringA"(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+	Private Declare Function WritePrivateProfileString Lib "KERNEL32"  Alias "WritePrivateProfileStringA"(<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpString As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As Integer
 	'
 	Private Sub frmTempSave_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		
@@ -110,7 +110,7 @@ Public Class frmTempSave
 						
 						btn1 = btn1 & btf1
 						
-						frmEditProp.DefInstance.lstProp.Items.Insert(i, btn1, 0)
+						frmEditProp.DefInstance.lstProp.Items.Insert(frmEditProp.DefInstance.lstProp.Items.Count, btn1, 0)
 						
 					End If
 					
@@ -163,7 +163,7 @@ Public Class frmTempSave
 						
 					End If
 					
-					frmEditProp.DefInstance.lstProp.Items.Insert(i, FrmMain.DefInstance.lstProp.Items(i).Text & btf1, 0)
+					frmEditProp.DefInstance.lstProp.Items.Insert(frmEditProp.DefInstance.lstProp.Items.Count, FrmMain.DefInstance.lstProp.Items(i).Text & btf1, 0)
 					
 				End If
 				

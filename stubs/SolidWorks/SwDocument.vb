@@ -336,6 +336,16 @@ Namespace SolidWorks.Interop.sldworks
             Dim kids = doc.Data.FindAll("Configuration").Where(Function(x) x.GetValue("Parent") = m_name).Select(Function(x) CObj(New SwConfiguration(doc, x.Name))).ToArray()
             Return If(kids.Length = 0, Nothing, kids)
         End Function
+
+        ''' <summary>This configuration's custom properties: names, evaluated values and types; returns their count.</summary>
+        Public Function GetCustomProperties(ByRef PropNames As Object, ByRef PropValues As Object, ByRef PropTypes As Object) As Integer Implements Configuration.GetCustomProperties
+            Dim m As New SwCustomPropertyManager(doc, m_name)
+            Dim names = If(m.GetNames(), New Object() {})
+            PropNames = names
+            PropValues = CType(names, Object()).Select(Function(n) CObj(m.Resolve(m.Get(CStr(n))))).ToArray()
+            PropTypes = CType(names, Object()).Select(Function(n) CObj(m.GetType2(CStr(n)))).ToArray()
+            Return CType(names, Object()).Length
+        End Function
     End Class
 
     Public Class SwCustomPropertyManager

@@ -285,6 +285,7 @@ Namespace SolidWorks.Interop.sldworks
         Function GetParent() As Configuration
         Function GetRootComponent() As Component2
         Function GetChildren() As Object
+        Function GetCustomProperties(ByRef PropNames As Object, ByRef PropValues As Object, ByRef PropTypes As Object) As Integer
         Property Comment() As String
         Property Description() As String
     End Interface
