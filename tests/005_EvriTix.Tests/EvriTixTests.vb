@@ -134,6 +134,44 @@ Public Class EvriTixTests
         Assert.Equal("", Dimension(doc, "D2@Sketch1").ValueIn("Above", KS, ""))
     End Sub
 
+    ''' <summary>The working configuration holds D1 at 25.04 with the label of rate 1.</summary>
+    Private Function OpenShifted() As SwDocument
+        Dim doc = Open()
+        doc.Data.Find("Dimension", "D1@Sketch1").SetValue("Value@" & KS, "0.02504")
+        doc.Data.Find("Dimension", "D1@Sketch1").SetValue("Above@" & KS, "公差率:1")
+        doc.Data.Sections.Add(New DocSection("Configuration", KS))
+        doc.ShowConfiguration2(KS)
+        Selects(doc, "D1@Sketch1")
+        Return doc
+    End Function
+
+    <Fact>
+    Public Sub SingleDialogStartsAtTheStoredRateAndItsDesignButtonResets()
+        Dim doc = OpenShifted()
+        Dim slider = 0
+        Dim design As Action(Of Form) = Sub(f)
+                                            slider = CType(f, FrmUserKosa1).slider1.Value
+                                            CType(f, FrmUserKosa1).Command3.PerformClick()
+                                        End Sub
+        Using closer As New ModalCloser(Steps(design))
+            mKosa.KosaSet()
+        End Using
+        Assert.Equal(100, slider)
+        Assert.Equal(0.025, Dimension(doc, "D1@Sketch1").GetSystemValue2(KS), 9)
+        Assert.Equal("", Dimension(doc, "D1@Sketch1").ValueIn("Above", KS, ""))
+    End Sub
+
+    <Fact>
+    Public Sub SingleDialogCancelRestoresValueAndLabel()
+        Dim doc = OpenShifted()
+        Dim cancel As Action(Of Form) = Sub(f) CType(f, FrmUserKosa1).Command2.PerformClick()
+        Using closer As New ModalCloser(Steps(cancel))
+            mKosa.KosaSet()
+        End Using
+        Assert.Equal(0.02504, Dimension(doc, "D1@Sketch1").GetSystemValue2(KS), 9)
+        Assert.Equal("公差率:1", Dimension(doc, "D1@Sketch1").ValueIn("Above", KS, ""))
+    End Sub
+
     <Fact>
     Public Sub ListOffersTheToleranceDimensionsAndSelectsTheCheckedOnes()
         Dim doc = Open()
