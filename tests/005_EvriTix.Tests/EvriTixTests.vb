@@ -88,6 +88,19 @@ Public Class EvriTixTests
     End Sub
 
     <Fact>
+    Public Sub UnsupportedHostVersionIsRefusedWithItsMessage()
+        Environment.SetEnvironmentVariable(SldWorksApp.RevisionSetting, "29.0.0")
+        Try
+            Using closer As New ModalCloser()
+                Assert.Equal(2, New SldWorksApp().LoadAddIn(GetType(mKosa).Assembly.Location))
+                Assert.Contains("未対応バージョンのため、組込を中止します。", closer.AllText)
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable(SldWorksApp.RevisionSetting, Nothing)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub OneDimensionGetsTheMachiningValueInTheWorkingConfiguration()
         Dim doc = Open()
         Selects(doc, "D1@Sketch1")
