@@ -440,6 +440,10 @@ Err020:
 
             strFile2 = Microsoft.VisualBasic.Left(strFile, Len(strFile) - 7)
             boolstatus = swDrawing.Extension.SaveAs(strPDFPath & strFile2 & ".pdf", 0, 0, eppdf, swErr, swWarning)
+            If boolstatus = False Then
+                Me.ErrSw = 2
+                fncPDFOut = False
+            End If
         ElseIf g_multi = 1 Then
 
             ' All sheets are stamped, then SaveAs4 writes them to one PDF named after the drawing.
@@ -495,6 +499,12 @@ Err020:
 
                 Next
             Else
+                If fncGetSheetSize(swDrawing) = False Then
+                    Me.ErrSw = 1
+                    fncPDFOut = False
+                    GoTo Err010
+                End If
+                subSealComposition2(1, swModel, swDrawing)
                 strFile2 = Microsoft.VisualBasic.Left(strFile, Len(strFile) - 7)
                 boolstatus = swDrawing.Extension.SaveAs(strPDFPath & strFile2 & ".pdf", 0, 0, eppdf, swErr, swWarning)
                 If boolstatus = False Then
@@ -746,16 +756,16 @@ Err010:
                 swDwgPaperSizes = myPageSetup.PrinterPaperSize
                 Select Case swDwgPaperSizes
                     Case 8
-                        G_INI_SEALC_1 = fncSysIniRead("SealCoordinates", "A4_1", StrFile)
-                        G_INI_SEALC_2 = fncSysIniRead("SealCoordinates", "A4_2", StrFile)
-                        G_INI_SEALC_3 = fncSysIniRead("SealCoordinates", "A4_3", StrFile)
-                        G_INI_SEALC_4 = fncSysIniRead("SealCoordinates", "A4_4", StrFile)
-                        BOOL = iSldWorks.SetUserPreferenceIntegerValue(swUserPreferenceIntegerValue_e.swTiffPrintPaperSize, swDwgPaperSizes_e.swDwgPaperA3size)
-                    Case 9
                         G_INI_SEALC_1 = fncSysIniRead("SealCoordinates", "A3_1", StrFile)
                         G_INI_SEALC_2 = fncSysIniRead("SealCoordinates", "A3_2", StrFile)
                         G_INI_SEALC_3 = fncSysIniRead("SealCoordinates", "A3_3", StrFile)
                         G_INI_SEALC_4 = fncSysIniRead("SealCoordinates", "A3_4", StrFile)
+                        BOOL = iSldWorks.SetUserPreferenceIntegerValue(swUserPreferenceIntegerValue_e.swTiffPrintPaperSize, swDwgPaperSizes_e.swDwgPaperA3size)
+                    Case 9
+                        G_INI_SEALC_1 = fncSysIniRead("SealCoordinates", "A4_1", StrFile)
+                        G_INI_SEALC_2 = fncSysIniRead("SealCoordinates", "A4_2", StrFile)
+                        G_INI_SEALC_3 = fncSysIniRead("SealCoordinates", "A4_3", StrFile)
+                        G_INI_SEALC_4 = fncSysIniRead("SealCoordinates", "A4_4", StrFile)
                         BOOL = iSldWorks.SetUserPreferenceIntegerValue(swUserPreferenceIntegerValue_e.swTiffPrintPaperSize, swDwgPaperSizes_e.swDwgPaperA4size)
                     Case Else
                         fncGetSheetSize = False
