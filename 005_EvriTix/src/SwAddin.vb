@@ -1,8 +1,6 @@
 Imports SolidWorks.Interop.sldworks
 Imports SolidWorks.Interop.swpublished
 
-<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("005_EvriTix.Tests")>
-
 ''' <summary>
 ''' 公差設定のアドイン: メニュー「公差設定@ﾕｰﾃｨﾘﾃｨ」(部品・アセンブリ) から KosaSet を呼ぶ。
 ''' </summary>

@@ -1,7 +1,5 @@
 Imports SolidWorks.Interop.sldworks
 
-<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("007_BrivoRio.Tests")>
-
 ''' <summary>
 ''' レイヤ振分のアドイン: 図面のメニュー「レイヤ振分@ﾕｰﾃｨﾘﾃｨ」で FrmLayer を表示する。
 ''' </summary>
