@@ -344,11 +344,11 @@ Public Class VeldeTraTests
 
     <Fact>
     Public Sub SlotChecksComeInTurnAndAUserSizeMapsToItsSlot()
-        SetIni("A3DeviceNAME=Plotter", "A4PDeviceNAME=Office", "A4PPaperSize=A4", "A1DeviceNAME=Office", "PUser2=841*594,A1")
+        SetIni("A3DeviceNAME=Plotter", "A4PDeviceNAME=NoSuchPrinter", "A4PPaperSize=A4", "A1DeviceNAME=NoSuchPrinter", "PUser2=841*594,A1")
         Start()
         AddRows(ThreeDrawings())
         Print(Sub(d) Assert.Equal("Plotter", d.DevCombo4.Text)).Dispose()
-        ' No paper for A3; A4P has paper, but no printer of that name is installed here; C's user size is A1's.
+        ' No paper for A3; A4P has paper, but no printer of that name is installed; C's user size is A1's.
         Assert.Equal({"!A.slddrw Sheet1　A3　;用紙サイズが設定されていません",
                       "!B.slddrw Sheet1　A4P　;プリンタがインストールされていません",
                       "!C.slddrw Sheet1　A1　;用紙サイズが設定されていません"}, LogLines())
