@@ -32,10 +32,10 @@ Public Module HostMain
                 Case "--kit"
                     For Each d In Directory.GetDirectories(v).OrderBy(Function(x) x)
                         Dim dll = Path.Combine(d, "addins", Path.GetFileName(d) & ".dll")
-                        If File.Exists(dll) Then form.Load(dll)
+                        If File.Exists(dll) Then form.LoadAddIn(dll)
                     Next
                     i += 1
-                Case "--addin" : form.Load(v) : i += 1
+                Case "--addin" : form.LoadAddIn(v) : i += 1
                 Case "--open"
                     If app.Open(Path.GetFullPath(v)) Is Nothing Then form.Log("not found: " & v)
                     i += 1
@@ -77,7 +77,7 @@ Public Class HostWindow
         Console.WriteLine(line)
     End Sub
 
-    Public Sub Load(ByVal dll As String)
+    Public Sub LoadAddIn(ByVal dll As String)
         Dim r As Integer
         Try
             r = app.LoadAddIn(dll)

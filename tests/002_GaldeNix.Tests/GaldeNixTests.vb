@@ -42,8 +42,8 @@ Public Class GaldeNixTests
             Assert.Contains("SolidWorks2025は、未対応バージョンのため、組込を中止します。", closer.AllText)
         End Using
         Assert.NotNull(Registry.CurrentUser.OpenSubKey("Software\TORRILIX\BTKIT0010100SWCK2010").GetValue("99"))
-        ' A second refusal within 30 seconds stays silent.
-        Threading.Thread.Sleep(600)
+        ' A second refusal within 30 seconds stays silent (the time is kept to the second).
+        Threading.Thread.Sleep(1100)
         Using closer As New ModalCloser()
             Assert.Equal(2, app.LoadAddIn(addinPath))
             Assert.Empty(closer.Seen)
