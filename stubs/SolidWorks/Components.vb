@@ -4,7 +4,9 @@
 '                         its own file):  Path=<file> (absolute; a relative one is taken from the assembly's folder),
 '                         Configuration=<referenced configuration; empty = the component file's active one>,
 '                         Suppression=<0 suppressed, 1 lightweight, 2 fully resolved (default), 3 resolved, 4 fully
-'                         lightweight>, Visible=<0 hidden, 1 visible (default)>.
+'                         lightweight>, Visible=<0 hidden, 1 visible (default)>, Envelope=<1 an envelope>,
+'                         ExcludeFromBOM=<1 left out of the bill of materials>.
+'   [Document]            ExternalReference=<name of the document a derived part comes from; default none>.
 '   [Feature <name>]      Type=<type name, default Extrusion>.
 ' Feature tree (FirstFeature/GetNextFeature): the planes, 原点, then the [Sketch], [Feature] and [Component] sections
 ' in file order (a component is a "Reference" feature of the same name).
@@ -134,6 +136,23 @@ Namespace SolidWorks.Interop.sldworks
             Return If(s.Key = "COMPONENT", FindComponent(s.Value), Nothing)
         End Function
 
+        Public Function GetExternalReferenceName() As String Implements ModelDoc2.GetExternalReferenceName
+            Dim s = Data.Find("Document")
+            Return If(s Is Nothing, "", s.GetValue("ExternalReference"))
+        End Function
+
+        ''' <summary>Lightweight components (suppression 1 or 4) in the whole tree.</summary>
+        Public Function GetLightWeightComponentCount() As Integer
+            Return CType(GetComponents(False), Object()).Count(Function(c) {1, 4}.Contains(CType(c, SwComponent).GetSuppression()))
+        End Function
+
+        Public Function ResolveAllLightWeightComponents(ByVal WarnUser As Boolean) As Integer
+            For Each c As SwComponent In CType(GetComponents(False), Object())
+                If {1, 4}.Contains(c.GetSuppression()) Then c.SetSuppression2(2)
+            Next
+            Return 0
+        End Function
+
         Public Function FirstFeature() As Object Implements ModelDoc2.FirstFeature
             Dim list As New List(Of SwFeature)
             For Each p In PlaneNames()
@@ -182,6 +201,11 @@ Namespace SolidWorks.Interop.sldworks
 
         Public Function GetTypeName2() As String Implements Feature.GetTypeName2
             Return typeName
+        End Function
+
+        ''' <summary>The stand-in has no specific object behind a feature.</summary>
+        Public Function GetSpecificFeature2() As Object Implements Feature.GetSpecificFeature2
+            Return Nothing
         End Function
 
         Public Function GetNextFeature() As Object Implements Feature.GetNextFeature
@@ -309,6 +333,19 @@ Namespace SolidWorks.Interop.sldworks
         Public Function GetModelDoc() As Object Implements Component2.GetModelDoc
             Return GetModelDoc2()
         End Function
+
+        Public Function IsEnvelope() As Boolean Implements Component2.IsEnvelope
+            Return Value("Envelope", "0") = "1"
+        End Function
+
+        Public Property ExcludeFromBOM() As Boolean Implements Component2.ExcludeFromBOM
+            Get
+                Return Value("ExcludeFromBOM", "0") = "1"
+            End Get
+            Set(ByVal value As Boolean)
+                SetValue("ExcludeFromBOM", If(value, "1", "0"))
+            End Set
+        End Property
 
         Public Function Select2(ByVal Append As Boolean, ByVal Mark As Integer) As Boolean Implements Component2.Select2
             If Section Is Nothing Then Return False

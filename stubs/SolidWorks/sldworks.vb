@@ -100,6 +100,7 @@ Namespace SolidWorks.Interop.sldworks
         Sub SketchConstraintsDelAll()
         ReadOnly Property SelectionManager() As SelectionMgr
         Function FirstFeature() As Object
+        Function GetExternalReferenceName() As String
         Sub EditDelete()
         Function GetLayerManager() As Object
         Function IsOpenedViewOnly() As Boolean
@@ -311,6 +312,8 @@ Namespace SolidWorks.Interop.sldworks
         Function GetModelDoc2() As Object
         Function GetModelDoc() As Object
         Function Select2(ByVal Append As Boolean, ByVal Mark As Integer) As Boolean
+        Function IsEnvelope() As Boolean
+        Property ExcludeFromBOM() As Boolean
     End Interface
 
     Public Interface Feature
@@ -320,6 +323,7 @@ Namespace SolidWorks.Interop.sldworks
         Function GetTypeName() As String
         Function GetFirstDisplayDimension() As Object
         Function GetNextDisplayDimension(ByVal DispDim As Object) As Object
+        Function GetSpecificFeature2() As Object
     End Interface
 
     Public Interface DisplayDimension
