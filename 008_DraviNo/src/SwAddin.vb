@@ -199,7 +199,13 @@ Partial Public Class SwAddin
             MsgBox("ライセンスの取得ができないため実行できません。", vbExclamation, "ＣＡＤ便利ツール")
             Exit Sub
         End If
+        FnameSet()
+    End Sub
 
+    ''' <summary>
+    ''' The job behind the licence check.
+    ''' </summary>
+    Public Sub FnameSet()
         Dim Frm_Folder1 As New Frm_Folder
 
         Dim swModel As ModelDoc2
@@ -253,7 +259,8 @@ Partial Public Class SwAddin
         ZokuseiMeiUC = fncSysIniRead("FnameZokusei", "Zokuseimei", tyoumei)
         ZokuseiMeiUC = Trim(ZokuseiMeiUC)
 
-        If ZokuseiMeiUC = "" Then
+        ' fncSysIniRead gives "ERR" for a missing key.
+        If ZokuseiMeiUC = "" Or ZokuseiMeiUC = "ERR" Then
             MsgBox("環境ファイルのプロパティ名読込に失敗しました。ZFNOption.iniを確認してください", MsgBoxStyle.Exclamation, "プロパティ別名保存")
             swModel = Nothing
             Exit Sub
@@ -473,6 +480,9 @@ Partial Public Class SwAddin
             End If
             swModDoc = swModDoc.GetNext()
         End While
+    End Sub
+
+    Public Sub AttachSWEvents()
     End Sub
 
     Function AttachModelDocEventHandler(ByVal modDoc As ModelDoc2) As Boolean

@@ -146,6 +146,8 @@ Namespace SolidWorks.Interop.sldworks
         Function GetProperties() As Object
         Function GetSize(ByRef Width As Double, ByRef Height As Double) As Integer
         ReadOnly Property PageSetup() As Object
+        ReadOnly Property CustomPropertyView() As String
+        Function GetViews() As Object
     End Interface
 
     Public Interface View
@@ -156,6 +158,8 @@ Namespace SolidWorks.Interop.sldworks
         Function LoadModel() As Boolean
         ReadOnly Property RootDrawingComponent() As DrawingComponent
         Function SetDisplayMode3(ByVal UseParent As Boolean, ByVal Mode As Integer, ByVal Facetted As Boolean, ByVal Edges As Boolean) As Boolean
+        ReadOnly Property Name() As String
+        ReadOnly Property ReferencedDocument() As ModelDoc2
     End Interface
 
     Public Interface DrawingComponent
