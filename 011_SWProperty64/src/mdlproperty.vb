@@ -1274,5 +1274,17 @@ Comp_Next:
         fncIdxChk = UBound(Data)
     End Function
 
+    ''' <summary>Clears what a run left in this module (rows, titles, the tree lists) once the window has closed.</summary>
+    Public Sub fncClear()
+        G_OUTDATA = Nothing
+        G_LEVEL = Nothing
+        G_FNAME = Nothing
+        G_Parent = Nothing
+        G_LEVEL2 = ""
+        G_FNAME2 = ""
+        G_TITLE = ""
+        G_UNIQUE = ""
+    End Sub
+
 
 End Module
