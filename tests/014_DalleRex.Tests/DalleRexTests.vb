@@ -348,6 +348,35 @@ Public Class DalleRexTests
         Assert.Empty(Directory.GetFiles(outDir))
     End Sub
 
+    <Fact>
+    Public Sub UnsavedDrawingYesSavesAndExports()
+        Dim doc = Drawing("Sheet1:8:0.42:0.297")
+        doc.CustomInfo2("", "Note") = "edited"
+        Dim c = Export(False, 0, DialogResult.Yes)
+        Assert.Contains("TIFF変換処理が終了しました。", c.AllText)
+        Assert.True(File.Exists(Path.Combine(outDir, "Frame.tif")))
+        Assert.Equal("edited", CType(app.ActiveDoc, SwDocument).CustomInfo2("", "Note"))
+    End Sub
+
+    <Fact>
+    Public Sub ListSealTypeWritesOneNoteOfTheSetHeight()
+        SetIni("TiffOption", "VFTiffOp_SealType", "4")
+        SetIni("TiffOption", "VFTiffOp_TextHeight", "5")
+        Drawing("Sheet1:8:0.42:0.297")
+        Dim dept = True
+        Dim c = RunDialog(Sub(f)
+                              dept = f.cmdNdata3(0).Visible
+                              f.cmbNData4(0).SelectedIndex = 2
+                              f.txtPath.Text = outDir
+                              f.cmdOK.PerformClick()
+                          End Sub)
+        Assert.False(dept)
+        Dim n = Notes(Record("Frame.tif"), "Sheet1")
+        Assert.Equal(3, n.Count)
+        Assert.Equal({"品質", "0.005", "0.0325"}, {n(0).GetValue("Text"), n(0).GetValue("Height"), n(0).GetValue("Y")})
+        Assert.Null(Record("Frame.tif").Find("SheetSketch", "Sheet1"))
+    End Sub
+
     <Theory>
     <InlineData("Size=12", "0.42:0.297", "0.31 0.335 0.36")>
     <InlineData("PrinterPaperSize=8", "0.5:0.3", "0.31 0.335 0.36")>
