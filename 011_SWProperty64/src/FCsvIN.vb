@@ -185,8 +185,9 @@ Public Class FCsvIN
             '
             For wrow = 0 To wNEWfrmvf.DataGrid1.RowCount - 1
                 ' Keys are compared after trimming. Every grid row with that key is updated, and a
-                ' later CSV row with the same key overwrites an earlier one.
-                If (Trim(wCsvArray(wKeyColumn)) = Trim(wNEWfrmvf.DataGrid1.Rows(wrow).Cells.Item(wmap(wKeyColumn)).Value)) Then
+                ' later CSV row with the same key overwrites an earlier one. A key header that no
+                ' grid column has matches no row (the failing cell read would enter the block).
+                If (wmap(wKeyColumn) > 0) AndAlso (Trim(wCsvArray(wKeyColumn)) = Trim(wNEWfrmvf.DataGrid1.Rows(wrow).Cells.Item(wmap(wKeyColumn)).Value)) Then
                     '
                     '       ＣＳＶデータの値をデータグリッドへ転送（キー項目を除く）
                     '

@@ -702,6 +702,9 @@ Comp_Next:
 
         swdimtypeval = ""
         G_LEVEL(intIdx) = level
+        ' The file and its parent, which the merge of NUM rows below compares.
+        G_FNAME(intIdx) = strFLName
+        G_Parent(intIdx) = strparent
 
         G_NUMIDX = 0
         startAttNum = 0
@@ -841,13 +844,15 @@ Comp_Next:
     End Sub
 
     ''' <summary>
-    ''' Adds one to the NUM field of the earlier row intidx2 and clears row intIdx. If the NUM
-    ''' column is index 4, G_NUMIDX is 5 and a count of "1" becomes "2".
+    ''' Adds one to the NUM fields (the evaluated one and the raw one before it) of the earlier row
+    ''' intidx2 and clears row intIdx. If the NUM columns are 3 and 4, G_NUMIDX is 5 and both counts
+    ''' of "1" become "2".
     ''' </summary>
     Public Sub subSetNum(ByRef strSpOutdata() As String, ByRef strSpOutdata2() As String, _
                             ByRef intIdx As Integer, ByRef intidx2 As Short)
 
         strSpOutdata(G_NUMIDX) = CShort(strSpOutdata(G_NUMIDX)) + 1
+        strSpOutdata(G_NUMIDX - 1) = CShort(strSpOutdata(G_NUMIDX - 1)) + 1
         G_OUTDATA(intidx2) = ""
 
         ' Starts at 1 to skip the empty element in front of the first "??".
