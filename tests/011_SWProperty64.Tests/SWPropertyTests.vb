@@ -124,6 +124,21 @@ Public Class SWPropertyTests
     End Sub
 
     <Fact>
+    Public Sub LightweightComponentsAreResolvedOnRequestAndExcludedOnesLeftOut()
+        WriteDoc("top.SLDASM", "[Component Bolt-1]", "Path=bolt.SLDPRT", "Suppression=1", "[Component Plate-1]", "Path=plate.SLDPRT", "Envelope=1",
+                 "[Component Plate-2]", "Path=plate.SLDPRT", "Suppression=0")
+        File.AppendAllText(ini, "[Jyogai]" & vbCrLf & "エンベロープ=1" & vbCrLf, Sjis)
+        Using closer As New ModalCloser(DialogResult.No)
+            Assert.Equal("top.SLDASM", Trim(Start().DataGrid1.Rows.Cast(Of DataGridViewRow).Single().Cells(2).Value))
+            Assert.Contains("ライトウェイト構成部品を含んでいます", closer.AllText)
+        End Using
+        wNEWfrmvf.Dispose()
+        Using closer As New ModalCloser(DialogResult.Yes)
+            Assert.Equal({"top.SLDASM", "bolt.SLDPRT"}, Start().DataGrid1.Rows.Cast(Of DataGridViewRow).Select(Function(r) Trim(r.Cells(2).Value)).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TickedRowsAreWrittenBackAsProperties()
         Dim f = Start()
         Dim plate = RowOf(f, "plate.SLDPRT")
