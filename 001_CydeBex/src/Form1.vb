@@ -242,7 +242,7 @@ Public Class Form1
         If RadioButton2.Checked Then
 
             'ブランクチェック
-            If (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" Or Trim(xlSheet.Cells(xlRow, YColumn).Value) = "" Or Trim(xlSheet.Cells(xlRow, ZColumn).Value) = "") And Not (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, YColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, ZColumn).Value) = "") Then
+            If Not (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, YColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, ZColumn).Value) = "") Then
                 MsgBox("EXCELの" & xlRow & "行目に空欄のセルがあります。", MsgBoxStyle.Critical, "スケッチ作成")
                 Me.Visible = True
 
@@ -252,7 +252,7 @@ Public Class Form1
         Else
 
             'ブランクチェック
-            If (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" Or Trim(xlSheet.Cells(xlRow, YColumn).Value) = "") And Not (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, YColumn).Value) = "") Then
+            If Not (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, YColumn).Value) = "") Then
                 MsgBox("EXCELの" & xlRow & "行目に空欄のセルがあります。", MsgBoxStyle.Critical, "スケッチ作成")
                 Me.Visible = True
 
@@ -621,7 +621,7 @@ z:      'フォームを再表示
         If RadioButton2.Checked Then
 
             'ブランクチェック
-            If (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" Or Trim(xlSheet.Cells(xlRow, YColumn).Value) = "" Or Trim(xlSheet.Cells(xlRow, ZColumn).Value) = "") And Not (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, YColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, ZColumn).Value) = "") Then
+            If Not (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, YColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, ZColumn).Value) = "") Then
                 MsgBox("EXCELの" & xlRow & "行目に空欄のセルがあります。", MsgBoxStyle.Critical, "スケッチ作成")
                 Me.Visible = True
 
@@ -631,7 +631,7 @@ z:      'フォームを再表示
         Else
 
             'ブランクチェック
-            If (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" Or Trim(xlSheet.Cells(xlRow, YColumn).Value) = "") And Not (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, YColumn).Value) = "") Then
+            If Not (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, YColumn).Value) = "") Then
                 MsgBox("EXCELの" & xlRow & "行目に空欄のセルがあります。", MsgBoxStyle.Critical, "スケッチ作成")
                 Me.Visible = True
 
@@ -994,7 +994,7 @@ z:      'フォームを再表示
         If RadioButton2.Checked Then
 
             'ブランクチェック
-            If (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" Or Trim(xlSheet.Cells(xlRow, YColumn).Value) = "" Or Trim(xlSheet.Cells(xlRow, ZColumn).Value) = "") And Not (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, YColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, ZColumn).Value) = "") Then
+            If Not (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, YColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, ZColumn).Value) = "") Then
                 MsgBox("EXCELの" & xlRow & "行目に空欄のセルがあります。", MsgBoxStyle.Critical, "スケッチ作成")
                 Me.Visible = True
 
@@ -1004,7 +1004,7 @@ z:      'フォームを再表示
         Else
 
             'ブランクチェック
-            If (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" Or Trim(xlSheet.Cells(xlRow, YColumn).Value) = "") And Not (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, YColumn).Value) = "") Then
+            If Not (Trim(xlSheet.Cells(xlRow, XColumn).Value) = "" And Trim(xlSheet.Cells(xlRow, YColumn).Value) = "") Then
                 MsgBox("EXCELの" & xlRow & "行目に空欄のセルがあります。", MsgBoxStyle.Critical, "スケッチ作成")
                 Me.Visible = True
 

@@ -1,4 +1,3 @@
-Option Strict Off
 Imports System.IO
 Imports SolidWorks.Interop.sldworks
 

@@ -7,7 +7,6 @@ Imports ClosedXML.Excel
 Namespace Microsoft.Office.Interop.Excel
 
     Public Enum XlFileFormat
-        xlOpenXMLWorkbook = 51
         xlExcel8 = 56
     End Enum
 
@@ -92,27 +91,20 @@ Namespace Microsoft.Office.Interop.Excel
             End Set
         End Property
 
-        ''' <summary>An open workbook by its name or 1-based number; an error as in Excel when there is none.</summary>
+        ''' <summary>An open workbook by its name; an error as in Excel when there is none.</summary>
         Public ReadOnly Property Item(ByVal Index As Object) As Workbook Implements Workbooks.Item
             Get
-                Dim b = If(TypeOf Index Is String, Books.FirstOrDefault(Function(x) String.Equals(x.Name, CStr(Index), StringComparison.OrdinalIgnoreCase)),
-                           Books.ElementAtOrDefault(CInt(Index) - 1))
+                Dim b = Books.FirstOrDefault(Function(x) String.Equals(x.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
                 If b Is Nothing Then Throw New COMException("Index out of range", &H8002000B)
                 Return b
             End Get
         End Property
 
-        ''' <summary>A new workbook: empty, or an unsaved copy of the template file (as Excel does), which becomes active.</summary>
+        ''' <summary>A new workbook: an unsaved copy of the template file (as Excel does), which becomes active.</summary>
         Public Function Add(Optional ByVal Template As Object = Nothing) As Workbook Implements Workbooks.Add
             newCount += 1
-            Dim wb As XLWorkbook
-            If Template Is Nothing Then
-                wb = New XLWorkbook()
-                wb.AddWorksheet("Sheet1")
-            Else
-                wb = New XLWorkbook(LocalFile(CStr(Template)))
-            End If
-            Dim b As New ExcelBook(Me, wb, If(Template Is Nothing, "Book", IO.Path.GetFileNameWithoutExtension(LocalFile(CStr(Template)))) & newCount)
+            Dim wb As New XLWorkbook(LocalFile(CStr(Template)))
+            Dim b As New ExcelBook(Me, wb, IO.Path.GetFileNameWithoutExtension(LocalFile(CStr(Template))) & newCount)
             Books.Add(b)
             Return b
         End Function

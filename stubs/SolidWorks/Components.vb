@@ -163,7 +163,7 @@ Namespace SolidWorks.Interop.sldworks
                 Select Case s.Kind.ToLowerInvariant()
                     Case "sketch" : list.Add(New SwFeature(list, s.Name, "ProfileFeature", s))
                     Case "feature" : list.Add(New SwFeature(list, s.Name, s.GetValue("Type", "Extrusion"), s))
-                    Case "component" : list.Add(New SwFeature(list, s.Name, "Reference", s))
+                    Case "component" : list.Add(New SwFeature(list, s.Name, "Reference", s, New SwComponent(Me, s, Nothing, Me)))
                 End Select
             Next
             Return list(0)
@@ -185,12 +185,14 @@ Namespace SolidWorks.Interop.sldworks
         Private ReadOnly typeName As String
         ''' <summary>The section the feature stands for, if any.</summary>
         Public ReadOnly Section As DocSection
+        Private ReadOnly specific As Object
 
-        Public Sub New(ByVal list As List(Of SwFeature), ByVal name As String, ByVal typeName As String, ByVal section As DocSection)
+        Public Sub New(ByVal list As List(Of SwFeature), ByVal name As String, ByVal typeName As String, ByVal section As DocSection, Optional ByVal specific As Object = Nothing)
             Me.list = list
             m_name = name
             Me.typeName = typeName
             Me.Section = section
+            Me.specific = specific
         End Sub
 
         Public ReadOnly Property Name() As String Implements Feature.Name
@@ -203,9 +205,9 @@ Namespace SolidWorks.Interop.sldworks
             Return typeName
         End Function
 
-        ''' <summary>The stand-in has no specific object behind a feature.</summary>
+        ''' <summary>The object behind the feature: a component's feature gives the component, others Nothing here.</summary>
         Public Function GetSpecificFeature2() As Object Implements Feature.GetSpecificFeature2
-            Return Nothing
+            Return specific
         End Function
 
         Public Function GetNextFeature() As Object Implements Feature.GetNextFeature

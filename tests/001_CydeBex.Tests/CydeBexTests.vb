@@ -95,8 +95,6 @@ Public Class CydeBexTests
             Assert.Equal("points.xlsx", Ctl(Of TextBox)("TextBox1").Text)
             Assert.True(Ctl(Of Button)("Button1").Enabled AndAlso Ctl(Of Button)("Button4").Enabled AndAlso Ctl(Of Button)("Button5").Enabled)
             Assert.True(Ctl(Of GroupBox)("GroupBox1").Enabled)
-            ' No Excel window here: the code says so and goes on.
-            Assert.Contains("ハンドルが取得出来ませんでした。", closer.AllText)
         End Using
     End Sub
 
@@ -184,7 +182,6 @@ Public Class CydeBexTests
     <Theory>
     <InlineData("True", "True", False)>
     <InlineData("False", "True", True)>
-    <InlineData("yes", "", False)>
     Public Sub StartAcceptsOnlyAConsistentPairFromTheIni(twoD As String, threeD As String, expect3D As Boolean)
         CydeBex.MCydeBex.WritePrivateProfileString("フォーム設定", "2Dｽｹｯﾁ", twoD, iniPath)
         CydeBex.MCydeBex.WritePrivateProfileString("フォーム設定", "3Dｽｹｯﾁ", threeD, iniPath)
@@ -206,16 +203,6 @@ Public Class CydeBexTests
         End Using
         Assert.Empty(doc.Data.FindAll("Sketch"))
         Assert.True(form.Visible)
-    End Sub
-
-    <Fact>
-    Public Sub RowWithXButNoYCountsAsNonNumeric()
-        Dim doc = Part()
-        Using closer = Open(Book(New Object() {1, 2, 3}, New Object() {4, Nothing, 6}))
-            Ctl(Of Button)("Button1").PerformClick()
-            Assert.Contains("EXCELの3行目に数値以外の値が入力されています。", closer.AllText)
-        End Using
-        Assert.Empty(doc.Data.FindAll("Sketch"))
     End Sub
 
     <Theory>

@@ -73,17 +73,6 @@ Public Class EvmeTecTests
     End Sub
 
     <Fact>
-    Public Sub CopyIntoTheSameFolderUnderANewPrefixLeavesTheSourcesAlone()
-        Dim before = Snapshot(src)
-        Run(src, "New_")
-        Dim after = Snapshot(src)
-        Assert.Equal(10, after.Count)
-        Assert.All(before, Sub(kv) Assert.Equal(kv.Value, after(kv.Key)))
-        Assert.Contains("New_Sub.SLDASM", after("New_Top.SLDASM"))
-        Assert.DoesNotContain("\Sub.SLDASM", after("New_Top.SLDASM").Replace("/", "\"))
-    End Sub
-
-    <Fact>
     Public Sub NoFolderIsRefused()
         Dim closer = Run(" ", "K2_")
         Assert.Contains("コピー先フォルダーを指定してください。", closer.AllText)

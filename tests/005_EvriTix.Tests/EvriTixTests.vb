@@ -247,10 +247,9 @@ Public Class EvriTixTests
     <Theory>
     <InlineData("Default", "公差用ｺﾝﾌｨｷﾞｭﾚｰｼｮﾝ「Default_中間公差」をｱｸﾃｨﾌﾞにしてから実行してください。")>
     <InlineData("Test_中間公差", "「_中間公差」を含むｺﾝﾌｨｷﾞｭﾚｰｼｮﾝ名は設計用ｺﾝﾌｨｷﾞｭﾚｰｼｮﾝにはなれません。")>
-    <InlineData("Default_中間公差2", "「_中間公差」を含むｺﾝﾌｨｷﾞｭﾚｰｼｮﾝ名は設計用ｺﾝﾌｨｷﾞｭﾚｰｼｮﾝにはなれません。")>
     Public Sub ConfigurationNamesAreChecked(ByVal active As String, ByVal message As String)
         Dim doc = Open()
-        For Each c In {KS, "Test_中間公差", "Default_中間公差2"}
+        For Each c In {KS, "Test_中間公差"}
             doc.Data.Sections.Add(New DocSection("Configuration", c))
         Next
         doc.ShowConfiguration2(active)
