@@ -34,6 +34,7 @@ Public Class VeldeTraTests
         File.WriteAllBytes(iniPath, iniBefore)
         Environment.SetEnvironmentVariable("SWNATIVE_SHELL_LOG", Nothing)
         Environment.SetEnvironmentVariable(SldWorksApp.RevisionSetting, Nothing)
+        Environment.SetEnvironmentVariable(SwDocument.PrintLogSetting, Nothing)
         File.Delete(shellLog)
         Directory.Delete(dir, True)
     End Sub
@@ -374,6 +375,23 @@ Public Class VeldeTraTests
         Assert.Equal("1", IniValue("PSheet"))
     End Sub
 
+    <KitTestPrinterFact>
+    Public Sub PrintOnAnInstalledPrinterSetsUpTheSheetAndPrintsIt()
+        SetIni("A4PDeviceNAME=KitTest", "A4PPaperSize=Letter", "A4PPaperBin=Tray2", "A4PFit=1", "A4Pscale=50", "A4PColor=2", "A4PHighQr=1")
+        Environment.SetEnvironmentVariable(SwDocument.PrintLogSetting, Path.Combine(dir, "print.log"))
+        Start()
+        AddRows(Drawing("B.slddrw", "Sheet1:7"))
+        Using closer = Print(Sub(d) d.UpDown1.Value = 2, DialogResult.No)
+            Assert.Contains("印刷正常終了", closer.AllText)
+        End Using
+        Assert.Equal({"B.slddrw Sheet1　;OK"}, LogLines())
+        Assert.Equal({"OK"}, Results())
+        ' Letter is paper kind 1; the queue's trays are custom sources (257 on).
+        Assert.Equal({"Printer=KitTest", "Document=" & dir.Replace("/", "\") & "\B.slddrw", "Sheet=Sheet1", "Copies=2", "Collate=0", "PrintFile=",
+                      "PaperSize=1", "PaperSource=257", "Orientation=1", "ScaleToFit=0", "Scale2=50", "DrawingColor=3", "HighQuality=1", "UsePageSetup=2"},
+                     File.ReadAllLines(Path.Combine(dir, "print.log")).Single().Split(CChar(vbTab)))
+    End Sub
+
     <Fact>
     Public Sub SaveSettingsWritesEveryOptionWithoutPrinting()
         Start()
@@ -454,5 +472,14 @@ Public Class VeldeTraTests
         Start()
         main.m18.PerformClick()
         Assert.False(main.Visible)
+    End Sub
+End Class
+
+''' <summary>A Fact that needs the CUPS printer KitTest, skipped where none is installed (.ci/run sets it up and stops without it).</summary>
+Public Class KitTestPrinterFactAttribute
+    Inherits FactAttribute
+
+    Public Sub New()
+        If Not Printing.PrinterSettings.InstalledPrinters.Cast(Of String).Contains("KitTest") Then Skip = "no CUPS printer KitTest (.ci/run sets it up)"
     End Sub
 End Class
