@@ -64,7 +64,7 @@ Module MdlCADTOOL
         Dim workName3 As String
         Dim work2 As Integer
         On Error Resume Next
-        ' The flag is cleared on each listing; left set, every later cancel reloaded the list and lost its ticks.
+        ' Cleared on each listing, so that a later cancel keeps the ticks.
         DialogResult1 = False
         ii = 0
         sform2.ListView1.Items.Clear()

@@ -2,7 +2,6 @@ Option Strict Off
 Imports System.Runtime.InteropServices
 Imports Microsoft.Win32
 Imports SolidWorks.Interop.sldworks
-Imports SolidWorks.Interop.swpublished
 
 ''' <summary>
 ''' The add-in class this part lacked, written in its siblings' form (009, 003): version gate, licence

@@ -205,7 +205,7 @@ Partial Public Class SwAddin
     ''' <summary>
     ''' The job behind the licence check.
     ''' </summary>
-    Public Sub FnameSet()
+    Friend Sub FnameSet()
         Dim Frm_Folder1 As New Frm_Folder
 
         Dim swModel As ModelDoc2

@@ -23,8 +23,6 @@ Partial Class FrmMain
 	Public WithEvents lblTemp As System.Windows.Forms.Label
 	Public WithEvents cmbTemp As System.Windows.Forms.ComboBox
 	Public WithEvents lstProp As System.Windows.Forms.ListView
-	Public WithEvents lblValue As System.Windows.Forms.Label
-	Public WithEvents cmbValue As System.Windows.Forms.ComboBox
 	Public WithEvents cmdRead As System.Windows.Forms.Button
 	Public WithEvents cmdWrite As System.Windows.Forms.Button
 	Public WithEvents cmdWriteAdd As System.Windows.Forms.Button
@@ -40,8 +38,6 @@ Partial Class FrmMain
 		Me.lblTemp = New System.Windows.Forms.Label
 		Me.cmbTemp = New System.Windows.Forms.ComboBox
 		Me.lstProp = New System.Windows.Forms.ListView
-		Me.lblValue = New System.Windows.Forms.Label
-		Me.cmbValue = New System.Windows.Forms.ComboBox
 		Me.cmdRead = New System.Windows.Forms.Button
 		Me.cmdWrite = New System.Windows.Forms.Button
 		Me.cmdWriteAdd = New System.Windows.Forms.Button
@@ -68,10 +64,6 @@ Partial Class FrmMain
 		Me.lstProp.FullRowSelect = True : Me.lstProp.HideSelection = False : Me.lstProp.MultiSelect = False
 		Me.lstProp.Columns.Add("名前", 130) : Me.lstProp.Columns.Add("値", 130)
 		Me.lstProp.Columns.Add("タイプ", 60) : Me.lstProp.Columns.Add("評価値", 130)
-		Me.lblValue.Location = New System.Drawing.Point(12, 346) : Me.lblValue.Size = New System.Drawing.Size(150, 20)
-		Me.lblValue.Name = "lblValue" : Me.lblValue.Text = "選択行の値"
-		Me.cmbValue.Location = New System.Drawing.Point(168, 344) : Me.cmbValue.Size = New System.Drawing.Size(200, 20)
-		Me.cmbValue.Name = "cmbValue"
 		Me.cmdRead.Location = New System.Drawing.Point(12, 376) : Me.cmdRead.Size = New System.Drawing.Size(76, 25)
 		Me.cmdRead.Name = "cmdRead" : Me.cmdRead.Text = "読込"
 		Me.cmdWrite.Location = New System.Drawing.Point(94, 376) : Me.cmdWrite.Size = New System.Drawing.Size(76, 25)
@@ -87,7 +79,7 @@ Partial Class FrmMain
 		Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
 		Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
 		Me.ClientSize = New System.Drawing.Size(520, 412)
-		Me.Controls.AddRange(New System.Windows.Forms.Control() {optUser, optConfig, cmbConfig, lblTConfig, TConfig, lblTemp, cmbTemp, lstProp, lblValue, cmbValue, cmdRead, cmdWrite, cmdWriteAdd, cmdEdit, cmdTempSave, cmdClose})
+		Me.Controls.AddRange(New System.Windows.Forms.Control() {optUser, optConfig, cmbConfig, lblTConfig, TConfig, lblTemp, cmbTemp, lstProp, cmdRead, cmdWrite, cmdWriteAdd, cmdEdit, cmdTempSave, cmdClose})
 		Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
 		Me.MaximizeBox = False
 		Me.MinimizeBox = False

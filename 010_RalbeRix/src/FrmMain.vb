@@ -102,24 +102,6 @@ Friend Class FrmMain
 		Next i
 	End Sub
 
-	''' <summary>The chosen row's value, with its property's values from defaultvalue.ini to choose from.</summary>
-	Private Sub lstProp_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstProp.SelectedIndexChanged
-		Dim vDef As Object = Nothing
-		Dim i As Short
-		If lstProp.SelectedItems.Count = 0 Then Exit Sub
-		cmbValue.Items.Clear()
-		Call frmTempSave.DefInstance.INILoad(lstProp.SelectedItems(0).Text, m_strDir & "\defaultvalue.ini", vDef)
-		For i = 0 To UBound(vDef) - 1
-			cmbValue.Items.Add(vDef(i))
-		Next i
-		cmbValue.Text = lstProp.SelectedItems(0).SubItems(1).Text
-	End Sub
-
-	Private Sub cmbValue_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbValue.TextChanged
-		If lstProp.SelectedItems.Count = 0 Then Exit Sub
-		lstProp.SelectedItems(0).SubItems(1).Text = cmbValue.Text
-	End Sub
-
 #Region "Upgrade Support "
 	Private Shared m_vb6FormDefInstance As FrmMain
 	Public Shared Property DefInstance() As FrmMain

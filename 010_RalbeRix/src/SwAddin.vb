@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 ' The add-in's start, which the part did not hold: ConnectToSW keeps the host for SWConnection and adds the menu
 ' item プロパティ管理 for parts and assemblies; its callback finds the template folder and shows the main window.
-Imports System.Runtime.InteropServices
 Imports SolidWorks.Interop.sldworks
 
 <Guid("6C1E0B52-3A7D-4F6B-9C41-2D8E5A7B0F13"), ComVisible(True)> _

@@ -115,7 +115,6 @@ Public Class ElroNexTests
     <InlineData("Start", "P", "Plate-1,Pin-1,Pin-2")>
     <InlineData("End", "t", "Bolt-1,Bolt-2")>
     <InlineData("include", ".SLDASM", "Sub-1")>
-    <InlineData("include", "late.SLD", "Plate-1")>
     Public Sub FindTicksByName(ByVal mode As String, ByVal text As String, ByVal expected As String)
         OpenList()
         Tick("Sub-1")

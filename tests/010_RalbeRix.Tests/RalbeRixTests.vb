@@ -119,8 +119,7 @@ Public Class RalbeRixTests
     <Fact>
     Public Sub WriteReplacesTheFileLevelProperties()
         Dim f = MainWindow()
-        f.lstProp.Items(0).Selected = True
-        f.cmbValue.Text = "ナット"
+        f.lstProp.Items(0).SubItems(1).Text = "ナット"
         f.lstProp.Items.RemoveAt(1)
         f.cmdWrite.PerformClick()
         Assert.Equal("ナット", doc.CustomInfo2("", "品名"))
@@ -162,8 +161,6 @@ Public Class RalbeRixTests
         f.cmbTemp.SelectedItem = "部品"
         ' 材質 has no default in the template: the first of its values in defaultvalue.ini.
         Assert.Equal("品名||30|;材質|SS400|30|;重量|10|3|", Rows(f.lstProp))
-        f.lstProp.Items(1).Selected = True
-        Assert.Equal({"SS400", "SUS304"}, f.cmbValue.Items.Cast(Of String).ToArray())
     End Sub
 
     <Fact>
