@@ -39,7 +39,7 @@ Partial Public Class Frm_初期画面
         End If
     End Sub
 
-    ''' <summary>Enables the items that need a list (remove, open, convert) and hides slot 5 as the conversion does.</summary>
+    ''' <summary>Enables the items that need a list (remove, open, convert).</summary>
     Private Sub ListEnable()
         Dim HasItems As Boolean = (ListView1.Items.Count > 0)
         m19.Enabled = HasItems
@@ -48,9 +48,6 @@ Partial Public Class Frm_初期画面
         Toolbar1.Items(6).Enabled = HasItems
         Toolbar1.Items(8).Enabled = HasItems
         Toolbar1.Items(9).Enabled = HasItems
-        If SWVer > 25 Then
-            Toolbar1.Items(5).Visible = False
-        End If
     End Sub
 
     ''' <summary>
