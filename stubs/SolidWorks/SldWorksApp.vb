@@ -229,12 +229,6 @@ Namespace SolidWorks.Interop.sldworks
             RaiseChanged()
         End Sub
 
-        Public Function CloseAllDocuments(ByVal IncludeUnsaved As Boolean) As Boolean Implements SldWorks.CloseAllDocuments
-            Documents.Clear()
-            m_active = Nothing
-            RaiseChanged()
-            Return True
-        End Function
 
         Public Function NewDocument(ByVal TemplateName As String, ByVal PaperSize As Integer, ByVal Width As Double, ByVal Height As Double) As Object Implements SldWorks.NewDocument
             Dim ext = Path.GetExtension(If(TemplateName, "")).ToLowerInvariant()
@@ -252,9 +246,6 @@ Namespace SolidWorks.Interop.sldworks
             Return Documents.FirstOrDefault()
         End Function
 
-        Public Function GetDocuments() As Object Implements SldWorks.GetDocuments
-            Return Documents.Cast(Of Object).ToArray()
-        End Function
 
         Public Function ActivateDoc2(ByVal Name As String, ByVal Silent As Boolean, ByRef Errors As Integer) As Object Implements SldWorks.ActivateDoc2
             Dim doc = FindDocument(Name)
@@ -292,9 +283,6 @@ Namespace SolidWorks.Interop.sldworks
             Return True
         End Function
 
-        Public Function GetUserPreferenceDoubleValue(ByVal UserPreferenceValue As Integer) As Double Implements SldWorks.GetUserPreferenceDoubleValue
-            Return CDbl(Pref("D", UserPreferenceValue, 0.0))
-        End Function
 
         Public Function SetUserPreferenceDoubleValue(ByVal UserPreferenceValue As Integer, ByVal Value As Double) As Boolean Implements SldWorks.SetUserPreferenceDoubleValue
             Preferences("D" & UserPreferenceValue) = Value
@@ -305,10 +293,6 @@ Namespace SolidWorks.Interop.sldworks
             Return CStr(Pref("S", UserPreferenceValue, ""))
         End Function
 
-        Public Function SetUserPreferenceStringValue(ByVal UserPreferenceValue As Integer, ByVal Value As String) As Boolean Implements SldWorks.SetUserPreferenceStringValue
-            Preferences("S" & UserPreferenceValue) = Value
-            Return True
-        End Function
 
         ''' <summary>Messages the host showed to the user (SendMsgToUser2), for a reader or a test.</summary>
         Public ReadOnly Messages As New List(Of String)

@@ -124,7 +124,7 @@ Namespace SolidWorks.Interop.sldworks
         End Function
 
         Public Function GetCustomInfoType3(ByVal Configuration As String, ByVal FieldName As String) As Integer Implements ModelDoc2.GetCustomInfoType3
-            Return CustomPropertyManager(Configuration).GetType2(FieldName)
+            Return New SwCustomPropertyManager(Me, If(Configuration, "")).GetType2(FieldName)
         End Function
 
         ''' <summary>Summary information, section [Summary], keyed by the field's number.</summary>
@@ -255,9 +255,6 @@ Namespace SolidWorks.Interop.sldworks
             Return True
         End Function
 
-        Public Function ForceRebuild3(ByVal TopOnly As Boolean) As Boolean Implements ModelDoc2.ForceRebuild3
-            Return True
-        End Function
 
         Public Sub ClearSelection2(ByVal All As Boolean) Implements ModelDoc2.ClearSelection2
             Selection.Clear()
@@ -400,7 +397,7 @@ Namespace SolidWorks.Interop.sldworks
             Return Get4(FieldName, False, ValOut, ResolvedValOut)
         End Function
 
-        Public Function Get4(ByVal FieldName As String, ByVal UseCached As Boolean, ByRef ValOut As String, ByRef ResolvedValOut As String) As Boolean Implements CustomPropertyManager.Get4
+        Public Function Get4(ByVal FieldName As String, ByVal UseCached As Boolean, ByRef ValOut As String, ByRef ResolvedValOut As String) As Boolean
             Dim s = Section()
             Dim found = s IsNot Nothing AndAlso s.HasKey(FieldName)
             ValOut = If(found, s.GetValue(FieldName), "")
@@ -408,7 +405,7 @@ Namespace SolidWorks.Interop.sldworks
             Return found
         End Function
 
-        Public Function Get5(ByVal FieldName As String, ByVal UseCached As Boolean, ByRef ValOut As String, ByRef ResolvedValOut As String, ByRef WasResolved As Boolean) As Integer Implements CustomPropertyManager.Get5
+        Public Function Get5(ByVal FieldName As String, ByVal UseCached As Boolean, ByRef ValOut As String, ByRef ResolvedValOut As String, ByRef WasResolved As Boolean) As Integer
             Dim found = Get4(FieldName, UseCached, ValOut, ResolvedValOut)
             WasResolved = found AndAlso ValOut <> ResolvedValOut
             Return If(found, If(WasResolved, 2, 0), 1)
@@ -426,7 +423,7 @@ Namespace SolidWorks.Interop.sldworks
         End Function
 
         ''' <summary>OverwriteExisting: 0 only if new, 1 delete and add, 2 replace the value.</summary>
-        Public Function Add3(ByVal FieldName As String, ByVal FieldType As Integer, ByVal FieldValue As String, ByVal OverwriteExisting As Integer) As Integer Implements CustomPropertyManager.Add3
+        Public Function Add3(ByVal FieldName As String, ByVal FieldType As Integer, ByVal FieldValue As String, ByVal OverwriteExisting As Integer) As Integer
             Dim s = Section(True)
             If s.HasKey(FieldName) Then
                 If OverwriteExisting = 0 Then Return 0
@@ -445,9 +442,6 @@ Namespace SolidWorks.Interop.sldworks
             Return 0
         End Function
 
-        Public Function Set2(ByVal FieldName As String, ByVal FieldValue As String) As Integer Implements CustomPropertyManager.Set2
-            Return [Set](FieldName, FieldValue)
-        End Function
 
         Public Function Delete(ByVal FieldName As String) As Integer Implements CustomPropertyManager.Delete
             Dim s = Section()
@@ -456,12 +450,9 @@ Namespace SolidWorks.Interop.sldworks
             Return 0
         End Function
 
-        Public Function Delete2(ByVal FieldName As String) As Integer Implements CustomPropertyManager.Delete2
-            Return Delete(FieldName)
-        End Function
 
         ''' <summary>The stand-in keeps no type with a value: every property is text (30).</summary>
-        Public Function GetType2(ByVal FieldName As String) As Integer Implements CustomPropertyManager.GetType2
+        Public Function GetType2(ByVal FieldName As String) As Integer
             Dim s = Section()
             Return If(s IsNot Nothing AndAlso s.HasKey(FieldName), 30, 0)
         End Function

@@ -10,19 +10,15 @@ Namespace SolidWorks.Interop.sldworks
         ReadOnly Property ActiveDoc() As Object
         Function OpenDoc6(ByVal FileName As String, ByVal Type As Integer, ByVal Options As Integer, ByVal Configuration As String, ByRef Errors As Integer, ByRef Warnings As Integer) As ModelDoc2
         Sub CloseDoc(ByVal Name As String)
-        Function CloseAllDocuments(ByVal IncludeUnsaved As Boolean) As Boolean
         Function NewDocument(ByVal TemplateName As String, ByVal PaperSize As Integer, ByVal Width As Double, ByVal Height As Double) As Object
         Function GetFirstDocument() As Object
-        Function GetDocuments() As Object
         Function ActivateDoc2(ByVal Name As String, ByVal Silent As Boolean, ByRef Errors As Integer) As Object
         Function GetUserPreferenceToggle(ByVal UserPreferenceValue As Integer) As Boolean
         Sub SetUserPreferenceToggle(ByVal UserPreferenceValue As Integer, ByVal OnFlag As Boolean)
         Function GetUserPreferenceIntegerValue(ByVal UserPreferenceValue As Integer) As Integer
         Function SetUserPreferenceIntegerValue(ByVal UserPreferenceValue As Integer, ByVal Value As Integer) As Boolean
-        Function GetUserPreferenceDoubleValue(ByVal UserPreferenceValue As Integer) As Double
         Function SetUserPreferenceDoubleValue(ByVal UserPreferenceValue As Integer, ByVal Value As Double) As Boolean
         Function GetUserPreferenceStringValue(ByVal UserPreferenceValue As Integer) As String
-        Function SetUserPreferenceStringValue(ByVal UserPreferenceValue As Integer, ByVal Value As String) As Boolean
         Function SendMsgToUser2(ByVal Message As String, ByVal Icon As Integer, ByVal Buttons As Integer) As Integer
         Function GetActiveConfigurationName(ByVal FilePathName As String) As String
         Function LoadAddIn(ByVal FileName As String) As Integer
@@ -87,7 +83,6 @@ Namespace SolidWorks.Interop.sldworks
         Function GetSaveFlag() As Boolean
         Sub SetSaveFlag()
         Function EditRebuild3() As Boolean
-        Function ForceRebuild3(ByVal TopOnly As Boolean) As Boolean
         Sub ClearSelection2(ByVal All As Boolean)
         Function InsertSketch2(ByVal UpdateEditRebuild As Boolean) As Boolean
         Function SketchRectangle(ByVal Val1 As Double, ByVal Val2 As Double, ByVal Z1 As Double, ByVal Val3 As Double, ByVal Val4 As Double, ByVal Z2 As Double, ByVal Val5 As Boolean) As Boolean
@@ -272,16 +267,10 @@ Namespace SolidWorks.Interop.sldworks
         Function GetNames() As Object
         Function [Get](ByVal FieldName As String) As String
         Function Get2(ByVal FieldName As String, ByRef ValOut As String, ByRef ResolvedValOut As String) As Boolean
-        Function Get4(ByVal FieldName As String, ByVal UseCached As Boolean, ByRef ValOut As String, ByRef ResolvedValOut As String) As Boolean
-        Function Get5(ByVal FieldName As String, ByVal UseCached As Boolean, ByRef ValOut As String, ByRef ResolvedValOut As String, ByRef WasResolved As Boolean) As Integer
         Function Get6(ByVal FieldName As String, ByVal UseCached As Boolean, ByRef ValOut As String, ByRef ResolvedValOut As String, ByRef WasResolved As Boolean, ByRef LinkToProperty As Boolean) As Integer
         Function Add2(ByVal FieldName As String, ByVal FieldType As Integer, ByVal FieldValue As String) As Integer
-        Function Add3(ByVal FieldName As String, ByVal FieldType As Integer, ByVal FieldValue As String, ByVal OverwriteExisting As Integer) As Integer
         Function [Set](ByVal FieldName As String, ByVal FieldValue As String) As Integer
-        Function Set2(ByVal FieldName As String, ByVal FieldValue As String) As Integer
         Function Delete(ByVal FieldName As String) As Integer
-        Function Delete2(ByVal FieldName As String) As Integer
-        Function GetType2(ByVal FieldName As String) As Integer
     End Interface
 
     Public Interface Configuration

@@ -234,8 +234,8 @@ Public Class DorvaTraTests
         Assert.Equal("Sheet2", Record("01_A100.tif").GetValue("ActiveSheet"))
         Assert.Equal("TIF", Record("B200.tif").GetValue("Kind"))
         ' The user-size sheet of A100 gave its height and width; B200's A4 sheet came last.
-        Assert.Equal(0.4, app.GetUserPreferenceDoubleValue(8))
-        Assert.Equal(0.5, app.GetUserPreferenceDoubleValue(9))
+        Assert.Equal(0.4, app.Preferences("D8"))
+        Assert.Equal(0.5, app.Preferences("D9"))
         Assert.Equal(6, app.GetUserPreferenceIntegerValue(10))
         Assert.Equal(300, app.GetUserPreferenceIntegerValue(9))
         Assert.Equal(0, app.GetUserPreferenceIntegerValue(583))
