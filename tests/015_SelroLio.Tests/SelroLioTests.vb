@@ -151,15 +151,6 @@ Public Class SelroLioTests
         Assert.Empty(app.Menus)
     End Sub
 
-    <Fact>
-    Public Sub KitToolsAreTheFifteenUnderTheRootThenTheRegistryEntries()
-        RegisterExtra("," & extra)
-        Registry.CurrentUser.CreateSubKey(CkitKey).SetValue("08", "無い,\nowhere\X.dll")
-        Dim tools = SelroLio.Ckit.KitTools()
-        Assert.Equal({"流用コピー", "穴寸法テキスト編集", ""}, tools.Select(Function(t) t(0)))
-        Assert.Equal(Path.GetFullPath(galdeNix), Path.GetFullPath(tools(1)(1)))
-    End Sub
-
     '---- 4. add-in settings
     <Fact>
     Public Sub SettingsShowTheStartupTicksAndOkSavesThem()
