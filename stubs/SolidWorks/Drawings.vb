@@ -37,16 +37,11 @@ Namespace SolidWorks.Interop.sldworks
         Private m_exportSheets As List(Of String)
 
         Public Function SheetNames() As List(Of String)
-            Dim names = Data.FindAll("Sheet").Select(Function(s) s.Name).ToList()
-            If names.Count = 0 Then names.Add("Sheet1")
-            Return names
+            Return SectionNames("Sheet", "Sheet1")
         End Function
 
         Public Function ActiveSheetName() As String
-            Dim s = Data.Find("Document")
-            Dim n = If(s Is Nothing, "", s.GetValue("ActiveSheet"))
-            Dim names = SheetNames()
-            Return If(names.Contains(n), n, names(0))
+            Return ActiveName("ActiveSheet", SheetNames())
         End Function
 
         Public Function GetSheetCount() As Integer Implements DrawingDoc.GetSheetCount

@@ -140,17 +140,26 @@ Namespace SolidWorks.Interop.sldworks
         End Property
 
         '---- configurations: sections [Configuration <name>]; [Document] ActiveConfiguration=<name>
-        Public Function ConfigurationNames() As List(Of String)
-            Dim names = Data.FindAll("Configuration").Select(Function(s) s.Name).ToList()
-            If names.Count = 0 Then names.Add("Default")
+        ''' <summary>The names of the sections of a kind, in order; the host's one default when there are none.</summary>
+        Public Function SectionNames(ByVal kind As String, ByVal fallback As String) As List(Of String)
+            Dim names = Data.FindAll(kind).Select(Function(s) s.Name).ToList()
+            If names.Count = 0 Then names.Add(fallback)
             Return names
         End Function
 
-        Public Function ActiveConfigurationName() As String
+        ''' <summary>The name that [Document] keeps under the key, if it is one of the names; else the first.</summary>
+        Public Function ActiveName(ByVal key As String, ByVal names As List(Of String)) As String
             Dim s = Data.Find("Document")
-            Dim n = If(s Is Nothing, "", s.GetValue("ActiveConfiguration"))
-            Dim names = ConfigurationNames()
+            Dim n = If(s Is Nothing, "", s.GetValue(key))
             Return If(names.Contains(n), n, names(0))
+        End Function
+
+        Public Function ConfigurationNames() As List(Of String)
+            Return SectionNames("Configuration", "Default")
+        End Function
+
+        Public Function ActiveConfigurationName() As String
+            Return ActiveName("ActiveConfiguration", ConfigurationNames())
         End Function
 
         Public Function GetConfigurationNames() As Object Implements ModelDoc2.GetConfigurationNames
