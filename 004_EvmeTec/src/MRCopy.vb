@@ -35,6 +35,10 @@ Module MRCopy
             Dim parent As Component2 = comp.GetParent
             refs.Add({If(parent Is Nothing, top, parent.GetPathName), p})
         Next
+        If newNames.Any(Function(kv) String.Equals(Path.GetFullPath(kv.Key.Replace("\"c, "/"c)), Path.GetFullPath(kv.Value), StringComparison.OrdinalIgnoreCase)) Then
+            MsgBox("コピー元と同じファイルにはコピーできません。" & vbCr & folder, vbExclamation, "流用コピー")
+            Exit Sub
+        End If
 
         Dim exists As String = String.Join(vbCr, newNames.Values.Where(Function(f) File.Exists(f)))
         If exists <> "" Then

@@ -39,13 +39,23 @@ Namespace SolidWorks.Interop.sldworks
             Dim newBase = Path.GetFileNameWithoutExtension(LocalPath(NewReference)) & "-"
             Dim n = 0
             For Each s In data.FindAll("Component")
-                If Not String.Equals(SwComponent.Resolve(local, s.GetValue("Path")), oldFull, StringComparison.OrdinalIgnoreCase) Then Continue For
+                If Not SameReference(local, s.GetValue("Path"), oldFull) Then Continue For
                 s.SetValue("Path", HostPath(NewReference))
                 If s.Name.StartsWith(oldBase, StringComparison.OrdinalIgnoreCase) Then s.Name = newBase & s.Name.Substring(oldBase.Length)
                 n += 1
             Next
             If n > 0 Then data.Save(local)
             Return n > 0
+        End Function
+
+        ''' <summary>
+        ''' Whether a stored component path names oldFull. A relative path names the file beside the document it was read
+        ''' from: for a copy, that is its source, whose path ends the way the relative path does.
+        ''' </summary>
+        Private Shared Function SameReference(ByVal local As String, ByVal stored As String, ByVal oldFull As String) As Boolean
+            If String.Equals(SwComponent.Resolve(local, stored), oldFull, StringComparison.OrdinalIgnoreCase) Then Return True
+            Dim rel = LocalPath(stored), root = Path.GetPathRoot(oldFull)
+            Return Not Path.IsPathRooted(rel) AndAlso oldFull.EndsWith(Path.GetFullPath(Path.Combine(root, rel)).Substring(root.Length - 1), StringComparison.OrdinalIgnoreCase)
         End Function
     End Class
 

@@ -73,6 +73,25 @@ Public Class EvmeTecTests
     End Sub
 
     <Fact>
+    Public Sub CopyOfAnAssemblyWithRelativePathsUsesTheCopies()
+        Write("Sub.SLDASM", "[Configuration Default]", "[Component Pin-1]", "Path=Pin.SLDPRT")
+        Write("Frame.SLDASM", "[Configuration Default]", "[Component Sub-1]", "Path=Sub.SLDASM", "[Component Bolt-1]", "Path=.\Bolt.SLDPRT")
+        app.Open(Path.Combine(src, "Frame.SLDASM"))
+        Run(dest, "R7_")
+        Dim copy = app.Open(Path.Combine(dest, "R7_Frame.SLDASM"))
+        Dim comps = CType(CType(copy, AssemblyDoc).GetComponents(False), Object()).Cast(Of Component2).ToList()
+        Assert.Equal({Path.Combine(dest, "R7_Sub.SLDASM"), Path.Combine(dest, "R7_Pin.SLDPRT"), Path.Combine(dest, "R7_Bolt.SLDPRT")}, comps.Select(Function(c) LocalPath(c.GetPathName())))
+    End Sub
+
+    <Fact>
+    Public Sub CopyOntoTheSourceItselfIsRefused()
+        Dim before = Snapshot(src)
+        Dim closer = Run(src, "", DialogResult.Yes)
+        Assert.Contains("コピー元と同じファイルにはコピーできません。", closer.AllText)
+        Assert.Equal(before, Snapshot(src))
+    End Sub
+
+    <Fact>
     Public Sub NoFolderIsRefused()
         Dim closer = Run(" ", "K2_")
         Assert.Contains("コピー先フォルダーを指定してください。", closer.AllText)
