@@ -108,7 +108,7 @@ Partial Friend Class frmPropertyEdit
 
         If System.IO.File.Exists(strLogPath) Then
             If MsgBox("プロパティを更新しました。" & vbCrLf & "参照部品は更新しませんでした、詳細については以下のログファイルを参照して下さい。" & vbCrLf & "ログファイル名:" & strLogPath & vbCrLf & "ログファイルを表示しますか。", MsgBoxStyle.YesNo + MsgBoxStyle.Information, "プロパティ編集") = vbYes Then
-                Call Shell("Notepad.exe """ & strLogPath & """", AppWinStyle.NormalFocus)
+                Call ShellExecute(Me.IsHandleCreated, "open", strLogPath, vbNullString, My.Application.Info.DirectoryPath(), 1)
             End If
 
         Else
@@ -208,7 +208,7 @@ Partial Friend Class frmPropertyEdit
         ' G_EditCHK is False during reloads, so programmatic fills do not check rows. Only edits
         ' in columns after 3 mark the row for update.
         If G_EditCHK AndAlso e.ColumnIndex > 3 Then
-            DataGrid1.Rows(e.RowIndex).Cells(0).Value = 1
+            DataGrid1.Rows(e.RowIndex).Cells(0).Value = True
         End If
     End Sub
 	

@@ -1191,7 +1191,7 @@ Comp_Next:
 
                     ' SelSW "1" pre-ticks every row's check box.
                     If G_INI_SELSW = "1" Then
-                        .Rows(Cnt2).Cells(0).Value = 1
+                        .Rows(Cnt2).Cells(0).Value = True
                     End If
 
                     spData = Split(Right(G_OUTDATA(Cnt), Len(G_OUTDATA(Cnt)) - 2), "??")

@@ -144,7 +144,7 @@ Public Class SWPropertyTests
         Dim plate = RowOf(f, "plate.SLDPRT")
         plate.Cells(5).Value = "板"
         plate.Cells(7).Value = "SS400"
-        Assert.Equal(1, plate.Cells(0).Value)
+        Assert.Equal(True, plate.Cells(0).Value)
         Using closer As New ModalCloser()
             f.cmdUpdate.PerformClick()
             Assert.Contains("プロパティを更新しました。", closer.AllText)
@@ -162,7 +162,7 @@ Public Class SWPropertyTests
         Dim f = Start()
         Dim bolt = RowOf(f, "bolt.SLDPRT")
         bolt.Cells(5).Value = "六角ボルト"
-        Using closer As New ModalCloser(DialogResult.No)
+        Using closer As New ModalCloser(DialogResult.Yes)
             f.cmdUpdate.PerformClick()
             Assert.Contains("参照部品は更新しませんでした", closer.AllText)
         End Using
@@ -170,6 +170,15 @@ Public Class SWPropertyTests
         Assert.Equal(0, bolt.Cells(0).Value)
         Dim log = Directory.GetFiles(addinDir, "プロパティ編集_参照部品リスト_*.log").Single()
         Assert.EndsWith("bolt.SLDPRT" & vbCrLf, File.ReadAllText(log))
+        Assert.Equal("ShellExecute" & vbTab & "open" & vbTab & log & vbTab, File.ReadAllLines(shellLog).Single().Replace("\", "/"))
+    End Sub
+
+    <Fact>
+    Public Sub SelSWTicksEveryRowTheTopOneIncluded()
+        File.WriteAllText(ini, File.ReadAllText(ini, Sjis).Replace("SelSW=0", "SelSW=1"), Sjis)
+        Dim f = Start()
+        Application.DoEvents()
+        Assert.All(f.DataGrid1.Rows.Cast(Of DataGridViewRow), Sub(r) Assert.Equal(True, r.Cells(0).Value))
     End Sub
 
     <Fact>
@@ -268,7 +277,7 @@ Public Class SWPropertyTests
         Dim plate = RowOf(f, "plate.SLDPRT")
         Assert.Equal("板", plate.Cells(5).Value)
         Assert.Equal("SS400,t2", plate.Cells(7).Value)
-        Assert.Equal(1, plate.Cells(0).Value)
+        Assert.Equal(True, plate.Cells(0).Value)
         Assert.Equal("ボルト", RowOf(f, "bolt.SLDPRT").Cells(5).Value)
     End Sub
 
