@@ -152,7 +152,7 @@ Partial Public Class Frm_初期画面
         Me.OpenFileDialog1.Multiselect = True
         '
         Me.ClientSize = New System.Drawing.Size(784, 548)
-        ' Keeps the window usable when it is given a size of 0 (g_Width and g_Height before the first resize).
+        ' The smallest size the user can drag the window to; it opens at the recorded size once one is recorded.
         Me.MinimumSize = New System.Drawing.Size(600, 400)
         Me.Controls.Add(Me.T_Msg)
         Me.Controls.Add(Me.ListView1)

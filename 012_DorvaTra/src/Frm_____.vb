@@ -101,7 +101,7 @@ Partial Public Class Frm_初期画面
 
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             For Each ffull As String In OpenFileDialog1.FileNames
-                If NameIsForDrawingFile(ffull) Then
+                If NameIsForDrawingFile(System.IO.Path.GetFileName(ffull)) Then
                     AddFile(ffull)
                     strFolderPath = System.IO.Path.GetDirectoryName(ffull)
                 End If

@@ -214,8 +214,10 @@ Partial Public Class SwAddin
             g_LoadSW1 = False
 
             ' 起動　ウインドウの大きさ指定
+            If g_Height > 0 And g_Width > 0 Then
             Frm_Main.Height = g_Height
             Frm_Main.Width = g_Width
+            End If
 
             ' 起動　時のリストビュークリア
             Frm_Main.ListView1.Items.Clear()

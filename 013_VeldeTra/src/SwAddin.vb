@@ -175,8 +175,10 @@ Partial Public Class SwAddin
         ' The form instance is shared and reused, so its size and list are reset before each
         ' showing. Unsorted keeps rows in the order they are added.
         GetIniInfo.g_LoadSW1 = False
+        If GetIniInfo.g_Height > 0 And GetIniInfo.g_Width > 0 Then
         GetIniInfo.Frm_Main.Height = GetIniInfo.g_Height
         GetIniInfo.Frm_Main.Width = GetIniInfo.g_Width
+        End If
 
         GetIniInfo.Frm_Main.ListView1.Items.Clear()
         GetIniInfo.Frm_Main.ListView1.Sorting = System.Windows.Forms.SortOrder.None

@@ -326,6 +326,21 @@ Public Class DorvaTraTests
     End Sub
 
     <Fact>
+    Public Sub AddingFilesLeavesOutOfficeLockFiles()
+        Start({})
+        Dim names = {Drawing("A100.slddrw", "Sheet1:8"), Drawing("~$A100.slddrw", "Sheet1:8")}
+        Dim pick As Action(Of Form) = Sub(f)
+                                          Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(main.OpenFileDialog1)
+                                          CType(field("fileNameComboBox"), ComboBox).Text = String.Join(" ", names.Select(Function(n) """" & n & """"))
+                                          CType(field("openSaveButton"), Button).PerformClick()
+                                      End Sub
+        Using New ModalCloser(pick)
+            main.M21.PerformClick()
+        End Using
+        Assert.Equal({"A100.slddrw"}, main.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub OpenInCadOpensTheSelectedDrawingInTheHost()
         Start()
         main.ListView1.Items(1).Selected = True
