@@ -436,6 +436,7 @@ Partial Public Class SwAddin
         End If
 
         Pririmex_Result = Frm_Folder1.ShowDialog()
+        Frm_Folder1.Dispose()
     End Sub
 
 #End Region

@@ -186,6 +186,31 @@ Public Class DraviNoTests
         Assert.Equal({"B-200.SLDPRT", "(ユーザー定義プロパティ：図番)"}, shown.Skip(1))
     End Sub
 
+    <Fact>
+    Public Sub RunsWithAnOverwriteQuestionLeaveNothingForTheFinalizer()
+        Settings("図番")
+        app.Open(Doc("Bolt.sldprt", Bolt))
+        Doc("B-200.SLDPRT", "[Configuration Old]" & vbLf)
+        For i = 1 To 2
+            Dim shownDialog As Form = Nothing
+            Dim answer As Action(Of Form) = Sub(f)
+                                                If f Is shownDialog Then Return
+                                                If f.Controls("Cmd_OK") Is Nothing Then f.DialogResult = DialogResult.No : Return
+                                                shownDialog = f
+                                                f.BeginInvoke(New Action(Sub() CType(f.Controls("Cmd_OK"), Button).PerformClick()))
+                                            End Sub
+            Using closer As New ModalCloser(Enumerable.Repeat(CObj(answer), 100).ToArray())
+                addin.FnameSet()
+                Assert.Contains("上書きしますか？", closer.AllText)
+            End Using
+            ' Under Mono a dialog left undisposed is finalized with the message box it owned, which ends the process.
+            Assert.True(shownDialog.IsDisposed)
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
+        Next
+        Assert.Equal("Old", Configs(Path.Combine(dir, "B-200.SLDPRT")))
+    End Sub
+
     '---- the dialog's own checks
     <Fact>
     Public Sub ExistingFileIsOverwrittenOnlyWhenConfirmed()
