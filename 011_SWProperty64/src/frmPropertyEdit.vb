@@ -368,5 +368,6 @@ Partial Friend Class frmPropertyEdit
             Call fncWriteValueString("CsvIN", "CsvINKey", "", strINIPath)
         End If
         Call fCsv.ShowDialog()
+        fCsv.Dispose()
     End Sub
 End Class

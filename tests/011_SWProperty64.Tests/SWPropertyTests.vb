@@ -282,6 +282,25 @@ Public Class SWPropertyTests
     End Sub
 
     <Fact>
+    Public Sub CsvImportWithNoFileSaysSoAndLeavesNothingForTheFinalizer()
+        Dim f = Start()
+        Dim shown As FCsvIN = Nothing
+        Using closer As New ModalCloser(New Action(Of Form)(Sub(box)
+                                                                shown = CType(box, FCsvIN)
+                                                                shown.BeginInvoke(New Action(Sub()
+                                                                                                 shown.txtCSVFile.Text = ""
+                                                                                                 shown.cmdOK.PerformClick()
+                                                                                                 shown.Close()
+                                                                                             End Sub))
+                                                            End Sub))
+            f.Button1.PerformClick()
+            Assert.Contains("ＣＳＶファイルが選択されていません", closer.AllText)
+        End Using
+        ' Under Mono a dialog left undisposed is finalized with the message box it owned, which ends the process.
+        Assert.True(shown.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub CsvKeyThatNoGridColumnHasChangesNothing()
         File.WriteAllText(ini, File.ReadAllText(ini, Sjis).Replace("CsvINKey=ファイル名", "CsvINKey=品番"), Sjis)
         Dim f = Start()
