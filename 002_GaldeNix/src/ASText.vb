@@ -60,6 +60,11 @@ Module ASText
             RegCheckExcel = My.Application.Info.DirectoryPath & "\穴寸法テキスト編集ツール2024.xls"
         End Select
 
+        If RegCheckExcel = "" Then
+            MsgBox("このバージョンに対応するファイルがありません。", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
+
         ' The workbook opens through its file association, with the add-in folder as the working
         ' directory.
         RegRESULTS = ShellExecute(0, "open", RegCheckExcel, vbNullString, My.Application.Info.DirectoryPath, 1) 'Excel起動
