@@ -49,11 +49,13 @@ Partial Public Class SwAddin
         ' Description and Title come from the SwAddinAttribute placed on this class.
         addinkey.SetValue("Description", addinAttr.Description)
         addinkey.SetValue("Title", addinAttr.Title)
+        addinkey.Close()
 
         keyname = "Software\SolidWorks\AddInsStartup\{" + t.GUID.ToString() + "}"
         addinkey = hkcu.CreateSubKey(keyname)
         ' The startup flag is written as a DWord.
         addinkey.SetValue(Nothing, addinAttr.LoadAtStartup, Microsoft.Win32.RegistryValueKind.DWord)
+        addinkey.Close()
     End Sub
 
     <System.Runtime.InteropServices.ComUnregisterFunctionAttribute()> _
@@ -105,6 +107,7 @@ Partial Public Class SwAddin
                 ' If the last rejection was recorded 1 to 30 seconds ago, loading stops without
                 ' showing the message again.
                 If dif.TotalSeconds >= 0.5 And dif.TotalSeconds <= 30 Then
+                    MRegistryKey.Close()
                     Return False
                 End If
             End If
@@ -124,6 +127,7 @@ Partial Public Class SwAddin
                 ' The time is written only after the message box closes, so the 30-second window
                 ' counts from when the user dismissed it.
                 MRegistryKey.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                MRegistryKey.Close()
             Else
                 ' 見つからない時は作成し値を登録 
                 Dim key As Microsoft.Win32.RegistryKey
@@ -131,6 +135,7 @@ Partial Public Class SwAddin
                 ' before the time is stored.
                 key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TORRILIX\BTKIT0010100SWCK2010")
                 key.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                key.Close()
             End If
 
             Return False
