@@ -54,12 +54,14 @@ Partial Public Class SwAddin
         rk.SetValue(Nothing, 0)
         rk.SetValue("Description", addinAttribute.Description)
         rk.SetValue("Title", addinAttribute.Title)
+        rk.Close()
 
         ' サブキー：起動時にアドインが呼ばれるようにする
         SubKey = "Software\SolidWorks\AddInsStartup\{" + t.GUID.ToString + "}"
         rk = KeyHKCU.CreateSubKey(SubKey)
         ' LoadAtStartup is stored as a DWord.
         rk.SetValue(Nothing, addinAttribute.LoadAtStartup, Microsoft.Win32.RegistryValueKind.DWord)
+        rk.Close()
 
     End Sub
 
