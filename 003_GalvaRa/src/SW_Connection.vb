@@ -98,11 +98,10 @@ EndError:
         ' Callers receive the same name array, in the order used to build the tree.
         varNameUpdate = configurationNames
 
-        ' Example: path C:\Work\Bolt.SLDPRT with title Bolt becomes C:\Work.SLDPRT, and cutting
-        ' seven characters, the length of the extension, leaves C:\Work.
-        DirName = Replace(swModel.GetPathName, "\" & listconfignames, "")
-        If InStrRev(DirName, ".", , CompareMethod.Binary) > 0 Then
-            DirName = Left(DirName, Len(DirName) - 7)
+        ' Example: path C:\Work\Bolt.SLDPRT becomes C:\Work, the text before the last backslash.
+        DirName = swModel.GetPathName
+        If InStrRev(DirName, "\", , CompareMethod.Binary) > 0 Then
+            DirName = Left(DirName, InStrRev(DirName, "\", , CompareMethod.Binary) - 1)
         End If
         frmMainC.DefInstance.txtOutFolder.Text = DirName
 
