@@ -7,7 +7,7 @@ Module TakeConfigApart
     Private lngWarnings As Integer
 
 
-    Public Sub FileCopy_Renamed(ByRef StrFilename As String)
+    Public Function FileCopy_Renamed(ByRef StrFilename As String) As Boolean
         On Error GoTo ErrorHandler
         swApplication.Visible = True
 
@@ -34,7 +34,7 @@ Module TakeConfigApart
 
         Else
             MsgBox("コンフィギュレーション分解ツールは使えません")
-            Exit Sub
+            Exit Function
         End If
         'ﾌｫﾙﾀﾞの最後の文字が「\」なら前処理はしない
         If Right(frmMainC.DefInstance.txtOutFolder.Text, 1) = "\" Then
@@ -46,16 +46,21 @@ Module TakeConfigApart
         ' reopened later in DeleteConfig.
         varOpen = swModel.SaveAs4(strFilePath, swSaveAsVersion_e.swSaveAsCurrentVersion, _
                                   swSaveAsOptions_e.swSaveAsOptions_Copy, lngErrors, lngWarnings)
+        If Not varOpen Then
+            MsgBox("出力フォルダへのコピーに失敗しました" & vbCr & strFilePath, vbCritical)
+            Exit Function
+        End If
 
 
+        FileCopy_Renamed = True
         On Error GoTo 0
-        Exit Sub
+        Exit Function
 
 ErrorHandler:
         MsgBox(Err.Description & vbCr & "At Line: " & Err.Source, vbCritical)
-        Exit Sub
+        Exit Function
 
-    End Sub
+    End Function
 
     Public Sub DeleteConfig(ByRef StrFilename As String, ByVal strConfigName As String, ByRef varNameUpdate As Object)
         On Error GoTo ErrorHandler
@@ -94,7 +99,7 @@ ErrorHandler:
         If varNum > 0 Then
             varNameC = Left(StrFilename, varNum - 1)
         Else
-            varNameC = Left(StrFilename, varNum - 1)
+            varNameC = StrFilename
         End If
 
         'Configuration,Descriptionをコピーしておく
@@ -309,8 +314,9 @@ ErrorHandler:
         End If
 
         varRowcount = 0
-        ' Val gives 0 for non-numeric text, so the user row count starts at 0.
+        ' Val gives 0 for non-numeric text; the user row number starts at 1 at least.
         varUserPc = Val(frmMainC.DefInstance.UserPropNo.Text)
+        If varUserPc < 1 Then varUserPc = 1
         If Trim(strCaption) <> "" Then
 
             frmMainC.DefInstance.fgConfigProp.RowCount = frmMainC.DefInstance.fgConfigPropM.RowCount

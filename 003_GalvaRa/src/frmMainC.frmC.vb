@@ -459,9 +459,10 @@ ErrorHandler:
                             .Name = s
                         End With
 
-                        Call FileCopy_Renamed(tmpNodeNameSkt)
-                        Call DeleteConfig(tmpNodeNameSkt, tmpNodeName, varNameUpdate)
-                        Call AddProp(tmpNodeNameSkt, tmpNodeName)
+                        If FileCopy_Renamed(tmpNodeNameSkt) Then
+                            Call DeleteConfig(tmpNodeNameSkt, tmpNodeName, varNameUpdate)
+                            Call AddProp(tmpNodeNameSkt, tmpNodeName)
+                        End If
                     End If
                 Else
                     txtLog_noCheck = txtLog_noCheck & tmpNodeNameSkt & "  "

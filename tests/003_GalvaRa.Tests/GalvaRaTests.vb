@@ -125,6 +125,19 @@ Public Class GalvaRaTests
     End Sub
 
     <Fact>
+    Public Sub ConfigurationWhoseCopyCannotBeWrittenIsSkippedWithOneMessage()
+        Model()
+        Open()
+        ' A folder that stands under the copy's name: the copy cannot be written.
+        Directory.CreateDirectory(Path.Combine(dir, "Long.sldprt"))
+        Node("Long").Checked = True
+        Dim shown = Execute(DialogResult.Yes)
+        Assert.Contains("出力フォルダへのコピーに失敗しました", shown)
+        Assert.DoesNotContain("At Line", shown)
+        Assert.Equal("Bracket.sldprt", CType(app.ActiveDoc, ModelDoc2).GetTitle())
+    End Sub
+
+    <Fact>
     Public Sub PropertiesMoveToFileLevelForOneConfigurationOrAll()
         Model()
         Open()
