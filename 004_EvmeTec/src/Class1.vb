@@ -64,10 +64,12 @@ Partial Public Class SwAddin
         keyCurU.SetValue(Nothing, 0)
         keyCurU.SetValue("Description", SWattr.Description)
         keyCurU.SetValue("Title", SWattr.Title)
+        keyCurU.Close()
 
         keyName = "Software\SolidWorks\AddInsStartup\{" + t.GUID.ToString + "}"
         keyCurU = keyUser.CreateSubKey(keyName)
         keyCurU.SetValue(Nothing, SWattr.LoadAtStartup, Microsoft.Win32.RegistryValueKind.DWord)
+        keyCurU.Close()
     End Sub
 
     <ComUnregisterFunctionAttribute()> _
@@ -121,6 +123,7 @@ Partial Public Class SwAddin
                 ' message. For example, a warning at 10:00:00 and a retry at 10:00:12 is 12 s,
                 ' so the retry is silent.
                 If spn1.TotalSeconds >= 0.5 And spn1.TotalSeconds <= 30 Then
+                    regkl.Close()
                     ConnectToSW = False
                     Exit Function
                 End If
@@ -140,10 +143,12 @@ Partial Public Class SwAddin
             ' window starts when the user dismisses it.
             If Not regkl Is Nothing Then
                 regkl.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                regkl.Close()
             Else
                 Dim regcu As Microsoft.Win32.RegistryKey
                 regcu = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TORRILIX\BTKIT0010100SWCK2010")
                 regcu.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                regcu.Close()
             End If
             ConnectToSW = False
             Exit Function
