@@ -157,8 +157,8 @@ Module mKosa
         If DimType = swDimensionType_e.swAngular AndAlso intDocUnits = swLengthUnit_e.swMETER AndAlso intUnits = -1 OrElse _
         DimType = swDimensionType_e.swAngular AndAlso intUnits = swLengthUnit_e.swMETER Then
             ' Keeps the digits after the point as text so they can be appended again after
-            ' truncation. With no point in the text, InStr gives 0 and the whole text is kept.
-            smvalStr = Mid(KsDimVal, InStr(KsDimVal, ".") + 1)
+            ' truncation. With no point in the text, nothing is kept.
+            If InStr(KsDimVal, ".") > 0 Then smvalStr = Mid(KsDimVal, InStr(KsDimVal, ".") + 1) Else smvalStr = ""
             ' Index of the last digit before the point. The loop counts zeros at the end of the
             ' integer part, right to left, and stops at the first nonzero digit.
             smtol0DimTenaiInt = CInt(KsDimVal.ToString.IndexOf(".")) - 1
