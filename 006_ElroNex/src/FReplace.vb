@@ -76,6 +76,7 @@ Friend Class FReplace
 				retval = Swmodel.Extension.SelectByID2(A_PartNAME, "COMPONENT", 0, 0, 0, False, 0, Nothing, 0)
 
 				Swcomp = swSelMgr.GetSelectedObject6(1, 0)
+				If Swcomp Is Nothing Then Continue For
                 ' The configuration is read before the replace so the new file keeps the same
                 ' configuration name.
                 refconfig = Swcomp.ReferencedConfiguration
