@@ -93,7 +93,11 @@ Module MdlCADTOOL
         Test = Component2Def.GetChildren
         ' An assembly with no children gives an upper bound of -1, so nothing is listed.
         jj = UBound(Test) 'シンボルの個数を取得
-        If jj < 0 Then Exit Sub
+        If jj < 0 Then
+            swApplication.SetUserPreferenceToggle(swUserPreferenceToggle_e.swLoadStructuredFromSLDASM, swvisibility)
+            swApplication.SetUserPreferenceToggle(swUserPreferenceToggle_e.swSuppressionState, swSuppression)
+            Exit Sub
+        End If
 
         ' Puts the children in feature tree order; the copy back into Test makes the loop use that
         ' order.
@@ -341,6 +345,7 @@ Module MdlCADTOOL
             INTok = swModel.Extension.SelectByID2(wTEST2, "COMPONENT", 0#, 0#, 0#, False, 0, Nothing, 0)
 
             wEditOwnerComp = swSelMgr.GetSelectedObject6(1, 0)
+            If wEditOwnerComp Is Nothing Then Continue For
             ' A suppressed component is shown as hidden even when its visible flag is set.
             If wEditOwnerComp.Visible = 0 Then
                 sform2.ListView1.Items(i).SubItems(4).Text = "非表示"
