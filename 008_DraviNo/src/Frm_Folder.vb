@@ -33,6 +33,11 @@ Friend Class Frm_Folder
 		End If
 
 		flgVB6 = SWModel.Extension.SaveAs(pathV, CInt(swSaveAsVersion_e.swSaveAsCurrentVersion), CInt(swSaveAsOptions_e.swSaveAsOptions_Silent), "", error_codeVB6, warningsVB6)
+		If Not flgVB6 Then
+			MsgBox("保存に失敗しました。(エラーコード: " & error_codeVB6 & ")", MsgBoxStyle.Exclamation, "プロパティ別名保存")
+			SWModel = Nothing
+			Exit Sub
+		End If
 		Me.Close()
 		SWModel = Nothing
 
