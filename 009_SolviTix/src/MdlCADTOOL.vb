@@ -235,11 +235,11 @@ ErrorHandler:
             If objPart.GetConfigurationCount > 0 Then
                 For iJ = 0 To objPart.GetConfigurationCount - 1
                     vCon = objPart.GetConfigurationNames()(iJ)
-                    ' Names and count come from the document-level list; each name is then looked
-                    ' up in configuration vCon.
-                    If objPart.GetCustomInfoCount > 0 Then
-                        For iI = 0 To objPart.GetCustomInfoCount - 1
-                            vVal = objPart.GetCustomInfoNames()(iI)
+                    ' Names and count come from the list of configuration vCon; each name is then
+                    ' looked up in configuration vCon.
+                    If objPart.GetCustomInfoCount2(vCon) > 0 Then
+                        For iI = 0 To objPart.GetCustomInfoCount2(vCon) - 1
+                            vVal = objPart.GetCustomInfoNames2(vCon)(iI)
                             vCusom = objPart.GetCustomInfoValue(vCon, vVal)
                             If Len(vCusom) > 10 Then
                                 If InStr(vCusom, "fromparent+") > 0 Then

@@ -189,13 +189,14 @@ Public Class SolviTixTests
     End Sub
 
     <Theory>
-    <InlineData("", "材質=SS400", False)>
-    <InlineData("", "材質=fromparent+SS400", True)>
-    <InlineData("Default", "材質=fromparent+SS400", True)>
-    Public Sub PropertiesFromAParentMarkAReferencePart(config As String, prop As String, expected As Boolean)
+    <InlineData("31", "", "材質=SS400", False)>
+    <InlineData("31", "", "材質=fromparent+SS400", True)>
+    <InlineData("31", "Default", "材質=fromparent+SS400", True)>
+    <InlineData("20", "Default", "材質=fromparent+SS400", True)>
+    Public Sub PropertiesFromAParentMarkAReferencePart(version As String, config As String, prop As String, expected As Boolean)
         Dim doc = Model()
         doc.Data.GetOrAdd("Properties", config).AddValue(prop.Split("="c)(0), prop.Split("="c)(1))
-        Part.GetType("SolviTix.MdlCommon").GetField("g_SwVer").SetValue(Nothing, "31")
+        Part.GetType("SolviTix.MdlCommon").GetField("g_SwVer").SetValue(Nothing, version)
         Dim isRef = Part.GetType("SolviTix.MdlCADTOOL").GetMethod("fncIsReferenceAtt").Invoke(Nothing, {CType(doc, ModelDoc2)})
         Assert.Equal(expected, isRef)
     End Sub
