@@ -112,6 +112,7 @@ Partial Public Class SwAddin
                 ' without showing the message again.
                 If elapsed.TotalSeconds >= 0.5 And elapsed.TotalSeconds <= 30 Then
                     ConnectToSW = False
+                    regKey.Close()
                     Exit Function
                 End If
             End If
@@ -128,9 +129,11 @@ Partial Public Class SwAddin
             ' refused silently.
             If regKey IsNot Nothing Then
                 regKey.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                regKey.Close()
             Else
                 Dim newKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\CKIT\BTKIT0010100SWCK2010")
                 newKey.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                newKey.Close()
             End If
             ConnectToSW = False
         ElseIf Not MTimeCheck.LicCheck(True) Then
@@ -177,12 +180,14 @@ Partial Public Class SwAddin
                 If swModel.GetType() = swDocumentTypes_e.swDocPART AndAlso MdlCADTOOL.fncIsReferenceAtt(swModel) Then
                     swModel = Nothing
                     MsgBox("参照部品のため、自動採番は実行できません。", MsgBoxStyle.Critical, "自動採番")
+                    frm.Dispose()
                     Exit Sub
                 End If
                 swModel = Nothing
             End If
             frm.ShowDialog()
         End If
+        frm.Dispose()
     End Sub
 
     Public Sub AttachEventHandlers()
