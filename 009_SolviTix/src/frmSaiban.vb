@@ -330,6 +330,7 @@ Friend Class frmSaiban
         ' Enter moves focus to the next control instead of being typed.
         If KeyAscii = 13 Then
             System.Windows.Forms.SendKeys.Send("{TAB}")
+            KeyAscii = 0
         End If
         eventArgs.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then
