@@ -449,6 +449,7 @@ Public Function fncIsReferenceAtt(ByRef objPart As SolidWorks.Interop.sldworks.M
     Dim bolFlag As Boolean
     Dim bolLinked As Boolean
     Dim strResolvedValOut As String
+    Dim varConfigPropNames As Object
     '初期化
     fncIsReferenceAtt = False
     intCnt1 = 0
@@ -545,12 +546,12 @@ Public Function fncIsReferenceAtt(ByRef objPart As SolidWorks.Interop.sldworks.M
                 'プロパティの数だけループする
                 strConfigName = objPart.GetConfigurationNames(intCnt2)
 
-                ' In this branch the count and names come from the file-level list, so each
-                ' configuration is only checked for names that also exist at file level.
-                If objPart.GetCustomInfoCount > 0 Then
-                    For intCnt1 = 0 To objPart.GetCustomInfoCount - 1
+                ' In this branch the count and names come from each configuration's own list.
+                varConfigPropNames = objPart.GetCustomInfoNames2(strConfigName)
+                If objPart.GetCustomInfoCount2(strConfigName) > 0 Then
+                    For intCnt1 = 0 To objPart.GetCustomInfoCount2(strConfigName) - 1
                         'プロパティ名の取得
-                        strKey = objPart.GetCustomInfoNames(intCnt1)
+                        strKey = varConfigPropNames(intCnt1)
 
                         'プロパティ値（解決後の値）の取得
                         strValue = objPart.GetCustomInfoValue(strConfigName, strKey)
