@@ -114,7 +114,8 @@ Partial Friend Class frmEditProp
                         End If
 
                     Else  'P = 0
-                        lstProp.Items(j).Text = TempStr
+                        lstProp.Items(j).Text = TempStr & Strings.Right(lstProp.Items(j).Text, _
+                         Len(lstProp.Items(j).Text) - N + 1)
                         If lstProp.Items(j).SubItems.Count > 1 Then
                             lstProp.Items(j).SubItems(1).Text = "30"
                         Else
@@ -184,6 +185,8 @@ Partial Friend Class frmEditProp
                     If w > 0 Then
                         DefStr = Strings.Right(txtProp.Text, Len(txtProp.Text) - w)
                         txtProp.Text = Strings.Left(txtProp.Text, w - 1)
+                    Else
+                        DefStr = ""
                     End If
 
                     For i = 0 To lstSelect_P.Items.Count - 1
@@ -204,7 +207,7 @@ Partial Friend Class frmEditProp
                                 End If
                             Else
                                 lstSelect_P.Items(i).SubItems.Insert(1, _
-                                 New ListViewItem.ListViewSubItem(Nothing, DefStr))
+                                 New ListViewItem.ListViewSubItem(Nothing, IIf(Trim(DefStr) = "", "30", DefStr)))
                             End If
                         End If
                     End If
@@ -309,7 +312,7 @@ Partial Friend Class frmEditProp
 
 
     Function fFileExist(ByRef mFileName As String) As Boolean
-        fFileExist = True
+        fFileExist = False
         On Error GoTo Cancel
         If Dir(mFileName, FileAttribute.Hidden) <> "" Then '隠し属性があっても決して空白にはならない
             fFileExist = True
@@ -328,6 +331,7 @@ Cancel:
         Dim res As Integer
         Dim strDataAll, strDataAllR, strDataAll2, strData As String
         Dim N As Short
+        Dim failed As Boolean = False
 
         For i = 0 To LstControl.Items.Count - 1
             strData = LstControl.Items(i).Text : strDataAll2 = StrValue : strDataAllR = StrPath
@@ -364,9 +368,10 @@ Cancel:
             Else
                 res = WritePrivateProfileString(strDataAll2, i + 1, strData, strDataAllR)
             End If
+            If res = 0 Then failed = True
 
         Next i
-        If res = 0 Then
+        If failed Then
             MsgBox("テーブル作成できません")
         End If
 
@@ -409,7 +414,7 @@ Cancel:
             Data1(i) = strData
             i = i + 1
         Loop
-        If i = 0 Then
+        If i = 1 Then
             INILoad = False
         Else
             ' With n keys found, i ends at n + 1, so RetBuf gets slots 0 to n and the last one
