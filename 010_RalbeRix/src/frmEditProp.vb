@@ -73,7 +73,7 @@ Partial Friend Class frmEditProp
     ''' extra null at the end. nSize counts characters. A return of nSize - 2 means the buffer was
     ''' too small and the data was cut off.
     ''' </summary>
-    Private Declare Function GetPrivateProfileSection Lib "KERNEL32" Alias "GetPrivateProfileSectionA" (ByVal lpAppName As String, ByRef lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+    Private Declare Function GetPrivateProfileSection Lib "KERNEL32" Alias "GetPrivateProfileSectionA" (ByVal lpAppName As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     ''' <summary>
     ''' A key of Nothing deletes the whole section, and a value of Nothing deletes just that key.
     ''' Returns zero on failure.
