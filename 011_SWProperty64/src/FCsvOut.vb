@@ -70,9 +70,9 @@ Public Class FCsvOut
                     ' A field is quoted when it contains a comma or begins with a quote, e.g. a,b
                     ' becomes "a,b".
                     If InStr(strWork, ",") > 0 Then
-                        strWork = """" & strWork & """"
+                        strWork = """" & Replace(strWork, """", """""") & """"
                     ElseIf Microsoft.VisualBasic.Left(strWork, 1) = """" Then
-                        strWork = """" & strWork & """"
+                        strWork = """" & Replace(strWork, """", """""") & """"
                     End If
                     strDatas = strDatas & strWork
                 End If
@@ -98,9 +98,9 @@ Public Class FCsvOut
                         End If
                         strWork = Trim(objDataGrid.Rows(intRow).Cells(intCol).Value)
                         If InStr(strWork, ",") > 0 Then
-                            strWork = """" & strWork & """"
+                            strWork = """" & Replace(strWork, """", """""") & """"
                         ElseIf Microsoft.VisualBasic.Left(strWork, 1) = """" Then
-                            strWork = """" & strWork & """"
+                            strWork = """" & Replace(strWork, """", """""") & """"
                         End If
                         strDatas = strDatas & strWork
                     End If
@@ -133,6 +133,7 @@ ErrExit:
         Exit Sub
 
 ErrExit2:
+        FileClose(intFileNum)
 
         MsgBox("ＣＳＶファイルの書込に失敗しました", MsgBoxStyle.Critical, "ＣＳＶ出力")
 
