@@ -139,6 +139,7 @@ Public Class SwAddin
                 ' still refuses to load.
                 If timLastConnect.TotalSeconds >= 0.5 And timLastConnect.TotalSeconds <= 30 Then
                     SwAddin_ConnectToSW = False
+                    regkey5.Close()
                     Exit Function
                 End If
 
@@ -154,9 +155,11 @@ Public Class SwAddin
             '終了時間を記録する
             If regkey5 IsNot Nothing Then
                 regkey5.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                regkey5.Close()
             Else
                 Dim regkey2 As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\CKIT\BTKIT0010100SWCK2010")
                 regkey2.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                regkey2.Close()
             End If
             ' Returning False makes SOLIDWORKS leave the add-in unloaded.
             SwAddin_ConnectToSW = False
