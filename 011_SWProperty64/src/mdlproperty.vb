@@ -241,14 +241,11 @@ Module mdlproperty
             If strAttGetS(intIdx2) = "NUM" Then
                 G_NUMFLAG = True
             End If
-            ' Entries whose first field is 1 add no header name. subSetForm indexes spTITLE by
-            ' column index.
-            If CDbl(strAttcombination(intIdx2)) <> 1 Then
-                If intIdx2 = 0 Then
-                    G_TITLE = strname(intIdx2)
-                Else
-                    G_TITLE = G_TITLE & "??" & strname(intIdx2)
-                End If
+            ' Every entry adds a header name, since subSetForm indexes spTITLE by column index.
+            If intIdx2 = 0 Then
+                G_TITLE = strname(intIdx2)
+            Else
+                G_TITLE = G_TITLE & "??" & strname(intIdx2)
             End If
         Next
 
@@ -332,6 +329,9 @@ Module mdlproperty
 
         'Feature取得順にソート
         Call subSetJun(vntcomp, vntComp2, k)
+        If fncIdxChk(vntComp2) = -1 Then
+            vntComp2 = vntcomp
+        End If
 
         '//編集後の数を取得
         k = UBound(vntComp2)
@@ -583,12 +583,12 @@ Comp_Next:
 
                     strConfName = objPart.GetConfigurationNames(k)
 
-                    ' The names come from the file-level list, and each one is looked up in
-                    ' configuration strConfName.
-                    If objPart.GetCustomInfoCount > 0 Then
+                    ' The names come from the list of configuration strConfName, and each one is
+                    ' looked up in that configuration.
+                    If objPart.GetCustomInfoCount2(strConfName) > 0 Then
 
-                        For i = 0 To objPart.GetCustomInfoCount - 1
-                            strPropName = objPart.GetCustomInfoNames(i)
+                        For i = 0 To objPart.GetCustomInfoCount2(strConfName) - 1
+                            strPropName = objPart.GetCustomInfoNames2(strConfName)(i)
                             strVal = objPart.GetCustomInfoValue(strConfName, strPropName)
                             If Len(strVal) > 10 Then
                                 lngValNum = InStr(strVal, "fromparent+")
@@ -1122,6 +1122,7 @@ Comp_Next:
                             NEWfrmvf.DataGrid1.Columns.Insert(IDX + 2, CmbVc(CommaCount))
                             CommaCount = CommaCount + 1
                         Else
+                            CmbVc(CommaCount).Items.Clear()
 
                             HEN = spTITLE(IDX) & If(isEvaluatedValueColumn(IDX), EVALUATED_VALUE_COLUMN_NAME, "")
                             HEN2 = If(isEvaluatedValueColumn(IDX), EVALUATED_VALUE_COLUMN_NAME, spTITLE(IDX))

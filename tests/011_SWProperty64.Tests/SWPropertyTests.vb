@@ -210,6 +210,10 @@ Public Class SWPropertyTests
         Assert.True(f.DataGrid1.Columns.Contains("図番"))
         Assert.False(f.DataGrid1.Columns.Contains("数量"))
         Assert.True(File.Exists(Path.Combine(addinDir, "GridWidth.txt")))
+        ' A first field of 1 keeps the column and its header.
+        WriteIni("CompAtt3=1,図番,図番,U,SW,")
+        f.cmdUp.PerformClick()
+        Assert.True(f.DataGrid1.Columns.Contains("図番"))
     End Sub
 
     <Fact>
