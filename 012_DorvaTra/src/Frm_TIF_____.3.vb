@@ -344,11 +344,11 @@ Partial Friend Class Frm_TIFオプション
 
         '結合
         If Frame4.Enabled = True Then
-            ' The merge distance is sent only when merging is on. Toggle 316 is already switched
-            ' on before CDbl runs, and CDbl throws on empty or non-numeric MDist text.
+            ' The merge distance is sent only when merging is on. With empty or non-numeric
+            ' MDist text, toggle 316 and the distance keep the application's current values.
             If Ch_Merge.CheckState = CheckState.Unchecked Then
                 swApplication.SetUserPreferenceToggle(316, False)
-            Else
+            ElseIf IsNumeric(MDist.Text) Then
                 swApplication.SetUserPreferenceToggle(316, True)
                 ok = swApplication.SetUserPreferenceDoubleValue(85, CDbl(MDist.Text))
             End If
@@ -456,8 +456,8 @@ Partial Friend Class Frm_TIFオプション
         End If
 
         ' Toggles 325 and 720 and both DPI values are sent only when SWVer is above 26; otherwise
-        ' the application keeps its own values. CInt throws on non-numeric HqDpi text and rounds
-        ' fractional text to even, so "300.5" becomes 300.
+        ' the application keeps its own values. Empty or non-numeric HqDpi text is not sent, and
+        ' CInt rounds fractional text to even, so "300.5" becomes 300.
         If SWVer > 26 Then
 
             If PDFCheck51.CheckState = CheckState.Unchecked Then
@@ -467,8 +467,8 @@ Partial Friend Class Frm_TIFオプション
             End If
 
             '## 2013/11/18 SolidWorksの仕様で解像度のmax2400まで
-            ok = swApplication.SetUserPreferenceIntegerValue(534, CInt(HqDpi1.Text))
-            ok = swApplication.SetUserPreferenceIntegerValue(535, CInt(HqDpi2.Text))
+            If IsNumeric(HqDpi1.Text) Then ok = swApplication.SetUserPreferenceIntegerValue(534, CInt(HqDpi1.Text))
+            If IsNumeric(HqDpi2.Text) Then ok = swApplication.SetUserPreferenceIntegerValue(535, CInt(HqDpi2.Text))
 
             If PDFCheck71.CheckState = CheckState.Unchecked Then
                 swApplication.SetUserPreferenceToggle(720, False)
