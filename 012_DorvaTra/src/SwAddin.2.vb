@@ -113,6 +113,7 @@ Partial Public Class SwAddin
                 dateStartRun = CType(StringStartRun, DateTime)
                 timediff = CDate(Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss")) - dateStartRun
                 If (timediff.TotalSeconds >= 0.5 And timediff.TotalSeconds <= 30) Then
+                    key.Close()
                     ConnectToSW = False
                     Exit Function
                 End If
@@ -131,11 +132,13 @@ Partial Public Class SwAddin
             '// 2020.06.08 added-start
             If key IsNot Nothing Then
                 key.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                key.Close()
             Else
                 Dim newkey As Microsoft.Win32.RegistryKey
                 newkey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(
                   "Software\CKIT\BTKIT0010100SWCK2010")
                 newkey.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                newkey.Close()
             End If
             '// 2020.06.08 added-end
 
