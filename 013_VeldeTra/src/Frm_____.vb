@@ -479,28 +479,32 @@ NextLoop:
         ' The Files collection is from the late-bound FileSystemObject, so myFile.name and
         ' myFolder.path are resolved at run time.
         For Each myFile In myFolder.Files
-            If NameIsForDrawingFile(myFile.name) Then
-                fpath = myFolder.path & "\" & myFile.name
-                If ListView1.Items.Count = 0 Then
-                    Label3.Text = "[新規印刷セット]"
+            Try
+                If NameIsForDrawingFile(myFile.name) Then
+                    fpath = myFolder.path & "\" & myFile.name
+                    fsize = FileLen(fpath) / 1024
+                    If ListView1.Items.Count = 0 Then
+                        Label3.Text = "[新規印刷セット]"
+
+                    End If
+                    P21 = ListView1.Items.Add(myFile.name, 1)
+
+                    If P21.SubItems.Count > 1 Then
+                        P21.SubItems(1).Text = (myFolder.path)
+                    Else
+                        P21.SubItems.Insert(1, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, myFolder.path))
+                    End If
+
+                    If P21.SubItems.Count > 2 Then
+                        P21.SubItems(2).Text = FormatNumber(fsize, 0, TriState.False, TriState.False, TriState.True) & "　KB"
+                    Else
+                        P21.SubItems.Insert(2, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, FormatNumber(fsize, 0, TriState.False, TriState.False, TriState.True) & "　KB"))
+                    End If
 
                 End If
-                P21 = ListView1.Items.Add(myFile.name, 1)
-
-                If P21.SubItems.Count > 1 Then
-                    P21.SubItems(1).Text = (myFolder.path)
-                Else
-                    P21.SubItems.Insert(1, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, myFolder.path))
-                End If
-
-                fsize = FileLen(fpath) / 1024
-                If P21.SubItems.Count > 2 Then
-                    P21.SubItems(2).Text = FormatNumber(fsize, 0, TriState.False, TriState.False, TriState.True) & "　KB"
-                Else
-                    P21.SubItems.Insert(2, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, FormatNumber(fsize, 0, TriState.False, TriState.False, TriState.True) & "　KB"))
-                End If
-
-            End If
+            Catch ex As Exception
+                MsgBox("ファイルが開けません" & vbCrLf & "(" & myFolder.path & "\" & myFile.name & ")", vbCritical)
+            End Try
         Next
 
         ListView1.Refresh()
@@ -511,7 +515,11 @@ NextLoop:
             With myFolder
                 If .SubFolders.Count > 0 Then
                     For Each mySub In .SubFolders
-                        sFolderSearch2(mySub)
+                        Try
+                            sFolderSearch2(mySub)
+                        Catch ex As Exception
+                            MsgBox("フォルダが開けません" & vbCrLf & "(" & mySub.path & ")", vbCritical)
+                        End Try
                     Next
                 End If
             End With
@@ -642,14 +650,16 @@ NextLoop:
     End Sub
 
     Private Sub LMouseUpSub()
-        ' Clearing g_LoadSW1 stops the SizeChanged handler from rescaling columns and from
-        ' recording g_Width and g_Height, from the first time a non-empty list gets focus.
+        ' g_LoadSW1 is cleared while the selection state is updated and restored before
+        ' returning, so the SizeChanged handler keeps working afterwards.
+        Dim prevLoadSW1 As Boolean = g_LoadSW1
         g_LoadSW1 = False
 
         Dim SelCount As Integer
         Dim i As Integer
 
         If Me.ListView1.Items.Count = 0 Then
+            g_LoadSW1 = prevLoadSW1
             Exit Sub
         End If
 
@@ -676,6 +686,7 @@ NextLoop:
         Me.m22.Enabled = True
         Me.P22.Enabled = True
 
+        g_LoadSW1 = prevLoadSW1
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
