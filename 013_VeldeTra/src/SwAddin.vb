@@ -118,6 +118,7 @@ Partial Public Class SwAddin
                 ' holds from 1 to 30 seconds after the last warning. A zero span (no timestamp
                 ' stored yet) or a negative one (clock set back) still shows the warning.
                 If tsp.TotalSeconds >= 0.5 And tsp.TotalSeconds <= 30 Then
+                    myKey.Close()
                     Return False 'イベントからの時間30秒の時スキップする
                 End If
             End If
@@ -135,9 +136,11 @@ Partial Public Class SwAddin
                 ' 30-second quiet period counts from the user's click, not from when the warning
                 ' appeared.
                 myKey.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                myKey.Close()
             Else
                 Dim rsKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\TORRILIX\BTKIT0010100SWCK2010")
                 rsKey.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                rsKey.Close()
             End If
             ' Returning False from ConnectToSW makes the host abort loading the add-in.
             Return False
