@@ -144,6 +144,7 @@ Partial Public Class SwAddin
                 ' loads do not stack message boxes. The timestamp is not rewritten here, so
                 ' the message returns once 30 seconds have passed.
                 If (spTime.TotalSeconds >= 0.5 And spTime.TotalSeconds <= 30) Then
+                    CKEY.Close()
                     Return False
                 End If
             End If
@@ -161,10 +162,12 @@ Partial Public Class SwAddin
             ' 30-second quiet window.
             If (CKEY IsNot Nothing) Then
                 CKEY.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                CKEY.Close()
             Else
                 Dim subKey As RegistryKey
                 subKey = Registry.CurrentUser.CreateSubKey("Software\TORRILIX\BTKIT0010100SWCK2010")
                 subKey.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                subKey.Close()
             End If
 
             Return False
@@ -223,9 +226,12 @@ Partial Public Class SwAddin
             Exit Sub
         End If
 
+        On Error GoTo MainError
         Main()
 
         Exit Sub
+MainError:
+        MsgBox(Err.Description, vbExclamation, "TIFF/PDF変換捺印")
     End Sub
 
 #End Region
