@@ -64,6 +64,7 @@ Public Module mdlCommon
         Dim ivalue As Integer
 
         ivalue = WritePrivateProfileString(garSection, garKey, garValue, garFileName)
+        WriteValueString = ivalue
 
     End Function
 
