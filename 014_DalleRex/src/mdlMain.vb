@@ -189,6 +189,7 @@ Module mdlMain
         frmNatu.ShowDialog()
 
         '開放
+        frmNatu.Dispose()
         frmNatu = Nothing
 
     End Sub
