@@ -268,6 +268,7 @@ Public Class F_Manual
                 cbarray(i + 8).Enabled = getenable
             End If
         Next i
+        kRegistry.Close()
 
 
     End Sub
@@ -357,6 +358,7 @@ Public Class F_Manual
 
             sKey = Format(s - 8, "00")
             getPath = kRegistry.GetValue(sKey, "")
+            kRegistry.Close()
             p = InStr(getPath, ",")
             If p > 0 Then
                 getPath = Microsoft.VisualBasic.Right(getPath, Len(getPath) - p)
@@ -386,6 +388,9 @@ Public Class F_Manual
 
         ' "open" hands the file to the default handler for .pdf files.
         retval = ShellExecute(0, "open", getFName, vbNullString, My.Application.Info.DirectoryPath, SW_SHOWNORMAL)
+        If retval <= 32 Then
+            MsgBox("マニュアルを開けませんでした。" & vbCrLf & getFName, MsgBoxStyle.Exclamation, "マニュアル表示")
+        End If
 
     End Sub
 

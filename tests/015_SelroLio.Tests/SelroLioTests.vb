@@ -48,6 +48,7 @@ Public Class SelroLioTests
         Environment.SetEnvironmentVariable(SldWorksApp.RevisionSetting, Nothing)
         Environment.SetEnvironmentVariable("SWNATIVE_SHELL_LOG", Nothing)
         File.Delete(shellLog)
+        File.Delete(Path.Combine(kit, "穴寸法テキスト編集ツールマニュアル.pdf"))
         For Each d In {"EvmeTec", "GaldeNix", "extra"}
             Directory.Delete(Path.Combine(kit, d), True)
         Next
@@ -102,6 +103,10 @@ Public Class SelroLioTests
     <Fact>
     Public Sub ManualListsTheToolsPresentAndHandsTheChosenManualToTheShell()
         RegisterExtra("ボルト位置チェック," & extra.Replace("/", "\"))
+        Dim manuals = {Path.Combine(kit, "穴寸法テキスト編集ツールマニュアル.pdf"), Path.Combine(kit, "extra", "ボルト位置チェックツールマニュアル.pdf")}
+        For Each m In manuals
+            File.WriteAllText(m, "")
+        Next
         Dim addin = Loaded()
         Dim shown As New List(Of String)
         Using RunDialog(AddressOf addin.PririmexDispManual,
@@ -119,6 +124,19 @@ Public Class SelroLioTests
         Assert.Equal({"ShellExecute" & vbTab & "open" & vbTab & kit.Replace("/", "\") & "\穴寸法テキスト編集ツールマニュアル.pdf" & vbTab,
                       "ShellExecute" & vbTab & "open" & vbTab & Path.Combine(kit, "extra").Replace("/", "\") & "\ボルト位置チェックツールマニュアル.pdf" & vbTab},
                      File.ReadAllLines(shellLog))
+    End Sub
+
+    <Fact>
+    Public Sub ManualThatIsMissingSaysSo()
+        Dim form As New SelroLio.F_Manual()
+        form.Show()
+        Application.DoEvents()
+        Ctl(Of RadioButton)(form, "RadioButton15").Checked = True
+        Using closer As New ModalCloser()
+            Ctl(Of Button)(form, "Button1").PerformClick()
+            Assert.Contains("マニュアルを開けませんでした。", closer.AllText)
+        End Using
+        form.Close()
     End Sub
 
     <Fact>
