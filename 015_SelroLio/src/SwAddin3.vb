@@ -134,6 +134,7 @@ Partial Public Class SwAddin
                 ' the add-in declines silently. A negative gap, from the clock being set back,
                 ' falls through to the message.
                 If startReturn.TotalSeconds >= 0 And startReturn.TotalSeconds <= 30 Then
+                    regKey.Close()
                     Return False
                 End If
             End If
@@ -159,9 +160,11 @@ Partial Public Class SwAddin
                 ' repeated load. The quoted '/' and ':' keep the separators fixed whatever the
                 ' culture, so CDate can read the value back.
                 regKey.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                regKey.Close()
             Else
                 Dim savekey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\CKIT\BTKIT0010100SWCK2010")
                 savekey.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                savekey.Close()
             End If
             Return False
         End If
@@ -231,6 +234,7 @@ Partial Public Class SwAddin
             If saveSWpath <> My.Application.Info.DirectoryPath Then
                 savekey.SetValue("06", My.Application.Info.DirectoryPath)
             End If
+            savekey.Close()
         End If 'ライセンス管理用アドインの設定---------------Ver1.0.05-E
         Return True
     End Function
