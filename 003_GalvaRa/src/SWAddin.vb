@@ -124,6 +124,7 @@ Partial Public Class SwAddin
                 ' If the last rejection was 1 to 30 s ago, the load is refused silently with no
                 ' second message box.
                 If diff_time.TotalSeconds >= 0.5 And diff_time.TotalSeconds <= 30 Then
+                    TmpRKey.Close()
                     ConnectToSW = False
                     Exit Function
                 End If
@@ -138,10 +139,12 @@ Partial Public Class SwAddin
             MsgBox(strMSG, MsgBoxStyle.Exclamation, "ＣＡＤ便利ツール")
             If TmpRKey IsNot Nothing Then
                 TmpRKey.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                TmpRKey.Close()
             Else
                 Dim MyRgKey As Microsoft.Win32.RegistryKey
                 MyRgKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TORRILIX\BTKIT0010100SWCK2010")
                 MyRgKey.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                MyRgKey.Close()
             End If
             ConnectToSW = False
             Exit Function

@@ -20,8 +20,10 @@ Public Class SwAddin
         addinKey.SetValue(Nothing, 0)
         addinKey.SetValue("Description", "SWKousei description")
         addinKey.SetValue("Title", "ElroNex")
+        addinKey.Close()
         addinKey = Registry.CurrentUser.CreateSubKey("Software\SolidWorks\AddInsStartup\{" & t.GUID.ToString() & "}")
         addinKey.SetValue(Nothing, True, RegistryValueKind.DWord)
+        addinKey.Close()
     End Sub
 
     <ComUnregisterFunction()> _
@@ -42,6 +44,7 @@ Public Class SwAddin
             Dim regKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\CKIT\BTKIT0010100SWCK2010", True)
             If regKey IsNot Nothing Then
                 Dim elapsed As TimeSpan = CDate(Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss")) - CDate(regKey.GetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss")))
+                regKey.Close()
                 If elapsed.TotalSeconds >= 0.5 And elapsed.TotalSeconds <= 30 Then Return False
             End If
             Dim msg As String = "現在、使用中のツールはSolidWorks2024対応版です。" & vbCr & vbCr
@@ -51,7 +54,9 @@ Public Class SwAddin
                 msg &= "未対応バージョンのため、組込を中止します。"
             End If
             MsgBox(msg, MsgBoxStyle.Exclamation, "ＣＡＤ便利ツール")
-            Registry.CurrentUser.CreateSubKey("Software\CKIT\BTKIT0010100SWCK2010").SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+            Using stamp As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\CKIT\BTKIT0010100SWCK2010")
+                stamp.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+            End Using
             Return False
         End If
 

@@ -43,11 +43,13 @@ Partial Public Class SwAddin
 
         rk.SetValue("Description", swAtr.Description)
         rk.SetValue("Title", swAtr.Title)
+        rk.Close()
 
         keyname = "Software\SolidWorks\AddInsStartup\{" + t.GUID.ToString() + "}"
         rk = hkcu.CreateSubKey(keyname)
         ' LoadAtStartup is written as a DWord, so True is stored as 1 and False as 0.
         rk.SetValue(Nothing, swAtr.LoadAtStartup, Microsoft.Win32.RegistryValueKind.DWord)
+        rk.Close()
 
     End Sub
 
@@ -117,6 +119,7 @@ Partial Public Class SwAddin
                 ' example, stored 10:00:00 and now 10:00:12 gives 12 s, so the load is silent. The
                 ' message therefore appears once per burst of load attempts.
                 If TimeSpan.TotalSeconds >= 0.5 And TimeSpan.TotalSeconds <= 30 Then
+                    regkey99.Close()
                     Return False
                 End If
             End If
@@ -133,10 +136,12 @@ Partial Public Class SwAddin
             ' refusal.
             If Not regkey99 Is Nothing Then
                 regkey99.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                regkey99.Close()
             Else
                 Dim regkey98 As Microsoft.Win32.RegistryKey
                 regkey98 = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TORRILIX\BTKIT0010100SWCK2010")
                 regkey98.SetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))
+                regkey98.Close()
             End If
             Return False
         End If

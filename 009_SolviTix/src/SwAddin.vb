@@ -58,11 +58,13 @@ Partial Public Class SwAddin
         addinKey.SetValue(Nothing, 0)
         addinKey.SetValue("Description", SWattr.Description)
         addinKey.SetValue("Title", SWattr.Title)
+        addinKey.Close()
 
         keyname = "Software\SolidWorks\AddInsStartup\{" & t.GUID.ToString() & "}"
         addinKey = hkcu.CreateSubKey(keyname)
         ' This per-user value decides whether the add-in loads at startup.
         addinKey.SetValue(Nothing, SWattr.LoadAtStartup, RegistryValueKind.DWord)
+        addinKey.Close()
     End Sub
 
     <ComUnregisterFunction()> _

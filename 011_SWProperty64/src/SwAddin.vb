@@ -78,12 +78,14 @@ Public Class SwAddin
         rk.SetValue(Nothing, 0)
         rk.SetValue("Description", SWattr.Description)
         rk.SetValue("Title", SWattr.Title)
+        rk.Close()
 
         '' Set the User's registry 
         key = "Software\SolidWorks\AddInsStartup\{" + t.GUID.ToString() + "}"
         rk = currentUser.CreateSubKey(key)
         ' The startup flag is stored as a DWORD: 1 when LoadAtStartup is True, 0 otherwise.
         rk.SetValue(Nothing, SWattr.LoadAtStartup, RegistryValueKind.DWord)
+        rk.Close()
 
     End Sub
 

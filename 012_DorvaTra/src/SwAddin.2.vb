@@ -59,10 +59,12 @@ Partial Public Class SwAddin
         addinSubkey.SetValue(Nothing, 0)
         addinSubkey.SetValue("Description", addinAttr.Description)
         addinSubkey.SetValue("Title", addinAttr.Title)
+        addinSubkey.Close()
 
         addinkey = "Software\SolidWorks\AddInsStartup\{" + t.GUID.ToString() + "}"
         addinSubkey = hkcu.CreateSubKey(addinkey)
         addinSubkey.SetValue(Nothing, addinAttr.LoadAtStartup, Microsoft.Win32.RegistryValueKind.DWord)
+        addinSubkey.Close()
 
     End Sub
 

@@ -55,9 +55,11 @@ Partial Public Class SwAddin
         addinkey.SetValue(Nothing, 0)
         addinkey.SetValue("Description", addinAttribute.Description)
         addinkey.SetValue("Title", addinAttribute.Title)
+        addinkey.Close()
         keyname = "Software\SolidWorks\AddInsStartup\{" + t.GUID.ToString() + "}"
         addinkey = hkcu.CreateSubKey(keyname)
         addinkey.SetValue(Nothing, addinAttribute.LoadAtStartup, RegistryValueKind.DWord)
+        addinkey.Close()
     End Sub
 
     <ComUnregisterFunction()>

@@ -67,12 +67,14 @@ Partial Public Class SwAddin
         addinkey.SetValue(Nothing, 0)
         addinkey.SetValue("Description", SWattr.Description)
         addinkey.SetValue("Title", SWattr.Title)
+        addinkey.Close()
 
         '// SolidWorks Add-in は自動的にロードされる
         guid = "Software\SolidWorks\AddInsStartup\{" + t.GUID.ToString() + "}"
         addinkey2 = rk.CreateSubKey(guid)
         ' LoadAtStartup is written as a DWORD under the current user's startup key.
         addinkey2.SetValue(Nothing, SWattr.LoadAtStartup, RegistryValueKind.DWord)
+        addinkey2.Close()
 
     End Sub
 

@@ -72,12 +72,14 @@ Partial Public Class SwAddin
         addinkey.SetValue(Nothing, 0)
         addinkey.SetValue("Description", addinAttr.Description)
         addinkey.SetValue("Title", addinAttr.Title)
+        addinkey.Close()
 
         keyname = "Software\SolidWorks\AddInsStartup\{" + t.GUID.ToString + "}"
         addinkey = hkcu.CreateSubKey(keyname)
         ' The per-user startup flag is written as a DWORD: 1 when LoadAtStartup is True, 0 when it
         ' is False.
         addinkey.SetValue(Nothing, addinAttr.LoadAtStartup, Microsoft.Win32.RegistryValueKind.DWord)
+        addinkey.Close()
     End Sub
 
     <ComUnregisterFunction()> _
