@@ -78,6 +78,7 @@ Class FConfig
                 ' it.
                 bRet = MyModel.Extension.SelectByID2(Modelnm, "COMPONENT", 0, 0, 0, False, 0, Nothing, 0)
                 Dim Component As Component2 = SelMgr.GetSelectedObject6(1, 0)
+                If Component Is Nothing Then Continue For
                 stcfg1 = Component.GetSuppression()
                 ' Fully resolving loads the component's model so GetModelDoc can read its
                 ' configurations. The original state is restored after the names are read.
@@ -165,6 +166,7 @@ Class FConfig
                 End If
                 bRet = MyModel3.Extension.SelectByID2(Modeln, "COMPONENT", 0, 0, 0, False, 0, Nothing, 0)
                 Dim Component As Component2 = SelMgr3.GetSelectedObject6(1, 0)
+                If Component Is Nothing Then Continue For
 
                 ' Reading the configuration back shows whether the switch took effect. A mismatch
                 ' marks the row red.

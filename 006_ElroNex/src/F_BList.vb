@@ -128,6 +128,7 @@ Public Class F_BList
 
                 ret = SwModel.Extension.SelectByID2(ss_BpartB, "COMPONENT", 0, 0, 0, False, 0, Nothing, 0)
                 SwComp = SwSelmgr.GetSelectedObject6(1, 0)
+                If SwComp Is Nothing Then Rowid = Rowid + 1 : Continue Do
 
                 ret = SwComp.Select2(False, 1)
 
