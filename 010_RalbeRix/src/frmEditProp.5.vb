@@ -382,15 +382,17 @@ Cancel:
         Dim strDataAllR, strData As String
         Dim i As Short
         Dim res As Integer
+        Dim failed As Boolean = False
 
         ' Stops before the last slot, so a buffer shaped like INILoad's RetBuf, with an empty
         ' final slot, can be written back as is.
         For i = 0 To UBound(Cbuf) - 1
             strData = StrValue : strDataAllR = StrPath
             res = WritePrivateProfileString(strData, CStr(i + 1), Cbuf(i), strDataAllR)
+            If res = 0 Then failed = True
         Next i
 
-        If res = 0 Then
+        If failed Then
             MsgBox("テーブル作成できません")
         End If
     End Sub

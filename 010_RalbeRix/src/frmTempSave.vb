@@ -7,7 +7,7 @@ Public Class frmTempSave
 	
 	
 	'プロパティファイルをセクション単位で読込む関数
-	Private Declare Function GetPrivateProfileSection Lib "KERNEL32" Alias "GetPrivateProfileSectionA" (ByVal lpAppName As String, ByRef lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+	Private Declare Function GetPrivateProfileSection Lib "KERNEL32" Alias "GetPrivateProfileSectionA" (ByVal lpAppName As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
 	Private Declare Function WritePrivateProfileString Lib "KERNEL32"  Alias "WritePrivateProfileStringA"(<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpString As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As Integer
 	'
 	Private Sub frmTempSave_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -120,8 +120,7 @@ Public Class frmTempSave
 				' longer list do not remain.
 				Call INIDel(VB.Trim(txtNewSave.text),SWConnection.m_strDir & "\property.ini")
 				
-				' INISave shows its error when the list is empty, so it is only called with at
-				' least one entry.
+				' INISave is only called with at least one entry.
 				If frmEditProp.DefInstance.lstProp.Items.Count <> 0 Then
 					
 					Call INISave(frmEditProp.DefInstance.lstProp,VB.Trim(txtNewSave.text),SWConnection.m_strDir & "\property.ini")
@@ -287,14 +286,16 @@ Public Class frmTempSave
 		
 		Dim i As Short
 		Dim btRet As Integer
+		Dim failed As Boolean = False
 		
 		For i = 0 To LstControl.Items.Count - 1
 			
 			' Keys are numbered from 1 in list order, matching what INILoad reads back.
 			btRet = WritePrivateProfileString(StrValue,CStr(i+1),LstControl.Items(i).Text,StrPath)
+			If btRet = 0 Then failed = True
 			
 		Next 
-		If btRet = 0 Then
+		If failed Then
 			
 			MsgBox("テーブル作成できません")
 			
