@@ -99,7 +99,7 @@ Module GetIniInfo
 
     Public Function WriteValueString(ByVal garSection As String, ByRef garKey As String, ByVal garValue As String, ByVal garFileName As String) As Integer
 
-        WritePrivateProfileString(garSection, garKey, garValue, garFileName)
+        WriteValueString = WritePrivateProfileString(garSection, garKey, garValue, garFileName)
 
     End Function
 
