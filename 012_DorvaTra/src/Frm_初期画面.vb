@@ -1,5 +1,5 @@
 ' The main window of 連続変換 (Frm_初期画面), missing from this part and written for it on the model of the sibling
-' part's list window (013_VeldeTra/src/Frm_____.vb): the list of drawings (ﾌｧｲﾙ名, ﾌｫﾙﾀﾞ名, ｻｲｽﾞ, 結果), the output
+' part's list window (013_VeldeTra/src/Frm_初期画面.vb): the list of drawings (ﾌｧｲﾙ名, ﾌｫﾙﾀﾞ名, ｻｲｽﾞ, 結果), the output
 ' folder Text1 ([SetSave] SavePath in SetDefault.ini), SaveCheck (save beside each source, [SetSave] SaveCheck),
 ' adding files and folders, removing, opening in the CAD program, and the conversion dialog Frm_TIFオプション.
 Imports SolidWorks.Interop.swconst
