@@ -1,5 +1,0 @@
-Imports SolidWorks.Interop.swconst
-Imports DorvaTra.Const_ReConvFile
-Partial Public Class ConvFile
-
-End Class
