@@ -68,6 +68,8 @@ Public Class CydeBexTests
                                           FileDialogField(Of ComboBox)(dlg, "fileNameComboBox").Text = workbook
                                           FileDialogField(Of Button)(dlg, "openSaveButton").PerformClick()
                                       End Sub
+        ' The dialog opens in the workbook's folder: Mono's refuses a typed path while the folder it remembers is gone.
+        dlg.InitialDirectory = Path.GetDirectoryName(workbook)
         Dim closer As New ModalCloser(fill)
         Ctl(Of Button)("Button3").PerformClick()
         Return closer
