@@ -28,7 +28,7 @@ Public Class FCsvIN
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         ' Runtime errors do not stop the import: the failing statement is skipped and the loop
-        ' carries on with the next one.
+        ' carries on with the next one. Only a file that cannot be opened is reported.
         On Error Resume Next
         ' ＣＳＶ入力
         '
@@ -58,6 +58,10 @@ Public Class FCsvIN
         '
         wFnum = FreeFile()
         FileOpen(wFnum, txtCSVFile.Text, OpenMode.Input)
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Critical, "ＣＳＶ入力")
+            Exit Sub
+        End If
 
         '   ＣＳＶファイル入力（先頭行）
         '       先頭行は列名としてみる
@@ -91,8 +95,8 @@ Public Class FCsvIN
                     wstr = wstr & wCsvArray2(wcnt)
                 Else
                     ' An empty segment comes from a doubled quote and is written back as one
-                    ' literal quote, except at the end of the line.
-                    If wcnt <> UBound(wCsvArray2) Then wstr = wstr & Chr(34)
+                    ' literal quote, except at the start or the end of the line.
+                    If wcnt <> 0 And wcnt <> UBound(wCsvArray2) Then wstr = wstr & Chr(34)
                 End If
             Next
         End If
@@ -173,7 +177,7 @@ Public Class FCsvIN
                     If wCsvArray2(wcnt) <> "" Then
                         wstr = wstr & wCsvArray2(wcnt)
                     Else
-                        If wcnt <> UBound(wCsvArray2) Then wstr = wstr & Chr(34)
+                        If wcnt <> 0 And wcnt <> UBound(wCsvArray2) Then wstr = wstr & Chr(34)
                     End If
                 Next
             End If

@@ -283,10 +283,13 @@ Public Class SWPropertyTests
         Assert.Equal("SS400,t2", plate.Cells(7).Value)
         Assert.Equal(True, plate.Cells(0).Value)
         Assert.Equal("ボルト", RowOf(f, "bolt.SLDPRT").Cells(5).Value)
+        ' A first field in quotes, in the header as in a row, is read without them.
+        Import(f, """品名"",ファイル名", """ボルトB"",bolt.SLDPRT")
+        Assert.Equal("ボルトB", RowOf(f, "bolt.SLDPRT").Cells(5).Value)
     End Sub
 
     <Fact>
-    Public Sub CsvImportWithNoFileSaysSoAndLeavesNothingForTheFinalizer()
+    Public Sub CsvImportWithNoFileOrAnUnreadableOneSaysSoAndLeavesNothingForTheFinalizer()
         Dim f = Start()
         Dim shown As FCsvIN = Nothing
         Using closer As New ModalCloser(New Action(Of Form)(Sub(box)
@@ -294,11 +297,14 @@ Public Class SWPropertyTests
                                                                 shown.BeginInvoke(New Action(Sub()
                                                                                                  shown.txtCSVFile.Text = ""
                                                                                                  shown.cmdOK.PerformClick()
+                                                                                                 shown.txtCSVFile.Text = Path.Combine(dir, "missing.csv")
+                                                                                                 shown.cmdOK.PerformClick()
                                                                                                  shown.Close()
                                                                                              End Sub))
                                                             End Sub))
             f.Button1.PerformClick()
             Assert.Contains("ＣＳＶファイルが選択されていません", closer.AllText)
+            Assert.Contains("missing.csv", closer.AllText)
         End Using
         ' Under Mono a dialog left undisposed is finalized with the message box it owned, which ends the process.
         Assert.True(shown.IsDisposed)
