@@ -375,8 +375,8 @@ Partial Friend Class Frm_TIFオプション
                 End If
             ElseIf DLL_Sel = 3 Then
                 ' A result of 3 stops the whole batch. Err_Close restores the TIFF toggles and
-                ' closes every open file, but the end line is not logged, the menus are not
-                ' re-enabled and no result message is shown.
+                ' toggle 305, hides the notice and closes every open file, but the end line is
+                ' not logged and no result message is shown.
                 GoTo Err_CLOSE
             End If
         Next i
@@ -446,7 +446,11 @@ Err_Close:
                 swApplication.SetUserPreferenceToggle(405, TIF_Slect(0))
             End If
         End If
+        If g_LayerDel = True Then
+            swApplication.SetUserPreferenceToggle(305, False)
+        End If
         System.Windows.Forms.Cursor.Current = Cursors.Default
+        Frm_Main.T_Msg.Visible = False
 
         'log出力
         FileClose()

@@ -272,9 +272,9 @@ Partial Friend Class Frm_PrintSet
 				
 			End If 
 			
-			' Sub-item 3 is the status column. A result of 3 jumps to DSPErr, which closes every
-			' open file number and skips the closing message and the re-enabling of the main
-			' form's menus and toolbar buttons.
+			' Sub-item 3 is the status column. A result of 3 jumps to DSPErr, which hides the notice,
+			' closes every open file number and skips the closing message and the re-enabling of the
+			' main form's menus and toolbar buttons.
 			If huka = 1 Then 
 				If Frm_Main.ListView1.Items.Item(i).SubItems.Count > 3 Then
 					Frm_Main.ListView1.Items.Item(i).SubItems(3).Text = "OK"
@@ -333,6 +333,7 @@ Partial Friend Class Frm_PrintSet
 DSPErr: 
 		Me.Close()
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+		Frm_Main.T_Msg.Visible = False
 		If Err.Number = -2147417848 Then
 		ElseIf Err.Number = 462 Then 
 		ElseIf Err.Number = -2147023170 Then 

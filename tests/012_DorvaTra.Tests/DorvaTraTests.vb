@@ -224,6 +224,26 @@ Public Class DorvaTraTests
     End Sub
 
     <Fact>
+    Public Sub RunStoppedByAnErrorClearsTheNoticeAndTheLayerSetting()
+        Dim map = Path.Combine(dir, "layers.map")
+        File.WriteAllText(map, "")
+        Start()
+        ' A drawing whose name has no extension stops the run with an error.
+        File.Copy(Path.Combine(dir, "B200.slddrw"), Path.Combine(dir, "C300"))
+        main.ListView1.Items.Add("C300").SubItems.AddRange({dir, ""})
+        Using closer = Convert(Sub(d)
+                                   d.Op_1.Checked = True
+                                   d.Ch_User.Checked = True
+                                   d.T_Map.Text = map
+                                   d.Ch_Export.Checked = False
+                                   d.Ch_NotLayer.Checked = False
+                               End Sub)
+        End Using
+        Assert.False(main.T_Msg.Visible)
+        Assert.False(app.GetUserPreferenceToggle(305))
+    End Sub
+
+    <Fact>
     Public Sub TiffJobWritesOneFilePerSheetWithThePaperSizeOfEachSheet()
         Start()
         Using closer = Convert(Sub(d) d.Op_3.Checked = True)
