@@ -550,7 +550,7 @@ ErrorHandler:
                 End If
 			Else
                 If varText = "" Then
-                    HzNode.Text = tvConfig.Nodes.Item(pr_NodeCounter).Name & "[" & tvConfig.Nodes.Item(1).Name & "]"
+                    HzNode.Text = HzNode.Name & "[" & tvConfig.Nodes.Item(0).Name & "]"
                 Else
                     HzNode.Text = HzNode.Name & "[" & tvConfig.Nodes.Item(0).Name & "]" & " → " & varText
                 End If
