@@ -325,6 +325,10 @@ Public Class RalbeRixTests
         ed.cmdUp_d.PerformClick()
         Assert.Contains("[材質]" & vbLf & "1=SS400" & vbLf & "2=A5052" & vbLf & "3=SUS304" & vbLf, ReadIni("defaultvalue.ini"))
         Assert.Equal("[材質]" & vbLf & "1=材質,30＊初期値＊" & vbLf, ReadIni("property.ini"))
+        ed.cmdDown_d.PerformClick()
+        Assert.Contains("[材質]" & vbLf & "1=SS400" & vbLf & "2=SUS304" & vbLf & "3=A5052" & vbLf, ReadIni("defaultvalue.ini"))
+        Assert.Equal("[材質]" & vbLf & "1=材質,30＊初期値＊" & vbLf, ReadIni("property.ini"))
+        ed.cmdUp_d.PerformClick()
         ed.lstDefault.Items(0).Focused = True
         Raise(ed, "lstDefault_Click")
         Using closer As New ModalCloser(DialogResult.OK)
