@@ -198,17 +198,18 @@ Public Class DorvaTraTests
     End Sub
 
     <Fact>
-    Public Sub DxfJobDeletesVisibleLayersWhenTheMapKeepsOnlyMappedOnes()
+    Public Sub DxfJobDeletesVisibleLayersWhenTheMapKeepsOnlyMappedOnesAndAlsoWhenAnErrorStopsTheRun()
         Dim map = Path.Combine(dir, "layers.map")
         File.WriteAllText(map, "")
         Start()
-        Using closer = Convert(Sub(d)
-                                   d.Op_2.Checked = True
-                                   d.Ch_User.Checked = True
-                                   d.T_Map.Text = map
-                                   d.Ch_Export.Checked = False
-                                   d.Ch_NotLayer.Checked = False
-                               End Sub)
+        Dim layerMap As Action(Of Object) = Sub(d)
+                                                d.Op_2.Checked = True
+                                                d.Ch_User.Checked = True
+                                                d.T_Map.Text = map
+                                                d.Ch_Export.Checked = False
+                                                d.Ch_NotLayer.Checked = False
+                                            End Sub
+        Using closer = Convert(layerMap)
             Assert.Contains("変換正常終了", closer.AllText)
         End Using
         Dim rec = DocFile.Load(Path.Combine(outDir, "A100.dwg"))
@@ -221,24 +222,10 @@ Public Class DorvaTraTests
         Assert.False(app.GetUserPreferenceToggle(305))
         ' The drawing file itself keeps its layers (the deletion is not saved).
         Assert.Contains("[Layer 寸法]", File.ReadAllText(Path.Combine(dir, "A100.slddrw")))
-    End Sub
-
-    <Fact>
-    Public Sub RunStoppedByAnErrorClearsTheNoticeAndTheLayerSetting()
-        Dim map = Path.Combine(dir, "layers.map")
-        File.WriteAllText(map, "")
-        Start()
-        ' A drawing whose name has no extension stops the run with an error.
+        ' A drawing whose name has no extension stops the next run with an error: the notice goes, 305 is cleared.
         File.Copy(Path.Combine(dir, "B200.slddrw"), Path.Combine(dir, "C300"))
         main.ListView1.Items.Add("C300").SubItems.AddRange({dir, ""})
-        Using closer = Convert(Sub(d)
-                                   d.Op_1.Checked = True
-                                   d.Ch_User.Checked = True
-                                   d.T_Map.Text = map
-                                   d.Ch_Export.Checked = False
-                                   d.Ch_NotLayer.Checked = False
-                               End Sub)
-        End Using
+        Convert(layerMap).Dispose()
         Assert.False(main.T_Msg.Visible)
         Assert.False(app.GetUserPreferenceToggle(305))
     End Sub
